@@ -1,11 +1,11 @@
 Imports System.ComponentModel
-Imports TORTERIO.XMLStructure
-Imports TORTERIO.BLL
+Imports ISH.XMLStructure
+Imports ISH.BLL
 
 Public Class AnsprechpersonAuswahl
 
 #Region " --- Variables --- "
-    Dim m_ds As TORTERIODataSource
+    Dim m_ds As ISHDataSource
     Dim m_dt As DataTable
 
 #End Region
@@ -23,7 +23,7 @@ Public Class AnsprechpersonAuswahl
 #End Region
 
 #Region " --- Sub & Function --- "
-    Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource)
+    Sub New(ds As ISH.XMLStructure.ISHDataSource)
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
         m_ds = ds
@@ -66,7 +66,7 @@ Public Class AnsprechpersonAuswahl
             dgAnsp.DataSource = m_dt
             FillList()
         Catch ex As Exception
-            TORTERIO.LogHandler.LogError(GetType(UserAuswahl), "Fehler beim Laden der Tabelle", ex)
+            ISH.LogHandler.LogError(GetType(UserAuswahl), "Fehler beim Laden der Tabelle", ex)
         End Try
     End Sub
 

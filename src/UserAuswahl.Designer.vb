@@ -27,7 +27,7 @@ Partial Class UserAuswahl
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(UserAuswahl))
         Me.cmdClose = New System.Windows.Forms.Button()
-        Me.dgUser = New TORTERIO.TORTERIO_DataGridView()
+        Me.dgUser = New ISH.ISH_DataGridView()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.picFilter = New System.Windows.Forms.PictureBox()
         Me.txtFilter = New System.Windows.Forms.TextBox()
@@ -94,7 +94,7 @@ Partial Class UserAuswahl
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel2.Location = New System.Drawing.Point(1, 41)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(776, 3)
@@ -170,7 +170,7 @@ Partial Class UserAuswahl
     End Sub
 
     Friend WithEvents cmdClose As System.Windows.Forms.Button
-    Friend WithEvents dgUser As TORTERIO.TORTERIO_DataGridView
+    Friend WithEvents dgUser As ISH.ISH_DataGridView
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents picFilter As System.Windows.Forms.PictureBox
     Friend WithEvents txtFilter As System.Windows.Forms.TextBox

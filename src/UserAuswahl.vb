@@ -1,8 +1,8 @@
-Imports TORTERIO.BLL
+Imports ISH.BLL
 Imports System.Text.RegularExpressions
-Imports TORTERIO.XMLStructure
+Imports ISH.XMLStructure
 Public Class UserAuswahl
-    Private m_ds As TORTERIODataSource
+    Private m_ds As ISHDataSource
     Private m_dt As DataTable
     ''' <summary>
     ''' Stays -1 unless a user is picked in the grid, so closing the dialog any other way reads as
@@ -10,7 +10,7 @@ Public Class UserAuswahl
     ''' </summary>
     Public m_UserID As Integer = -1
 
-    Public Sub New(ByVal ds As TORTERIODataSource)
+    Public Sub New(ByVal ds As ISHDataSource)
 
         ' This call is required by the designer.
         InitializeComponent()
@@ -49,7 +49,7 @@ Public Class UserAuswahl
             FillList()
 
         Catch ex As Exception
-            TORTERIO.LogHandler.LogError(GetType(UserAuswahl), "Fehler beim Laden der Tabelle", ex)
+            ISH.LogHandler.LogError(GetType(UserAuswahl), "Fehler beim Laden der Tabelle", ex)
         End Try
     End Sub
 

@@ -65,7 +65,7 @@ Partial Public Class ucStammdaten
 
         ' The policy is fetched once per panel, using the policy inherited for
         ' "Projektmanagement".
-        m_SecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Projektmanagement")
+        m_SecPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Projektmanagement")
 
         m_datasource = ds
         m_Mode = ID
@@ -78,7 +78,7 @@ Partial Public Class ucStammdaten
 
         ' The personnel number is read once here, so a later change of the current user is not
         ' reflected in this panel.
-        m_pnr = DRARALIOSecurityProvider.CurrentUser.PNR
+        m_pnr = LROOESecurityProvider.CurrentUser.PNR
 
         m_PluginManager = pmanager
 
@@ -87,6 +87,8 @@ Partial Public Class ucStammdaten
         PMMain.p_Projektname = ""
         PMMain.p_Projektnummer = ""
         m_dtNode = dtnode
+        AddHandler m_timer.Tick, AddressOf OnTimer
+        m_timer.Start()
 
     End Sub
 

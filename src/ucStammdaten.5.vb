@@ -1,6 +1,6 @@
-Imports TORTERIO.PMMain
-Imports TORTERIO.RKVView.CommonUIControls.Tools
-Imports TORTERIO.Secure.Interface
+Imports ISH.PMMain
+Imports ISH.RKVView.CommonUIControls.Tools
+Imports ISH.Secure.Interface
 
 Partial Public Class ucStammdaten
     Inherits UserControl
@@ -383,7 +383,7 @@ Partial Public Class ucStammdaten
                     ' A filled plandaten_bestand counts as handed over, so only reopening is
                     ' offered. Otherwise the supporter from GetCAFMBetreuerByRKV_ID is shown.
                     If Not IsDBNull(dtProjekt.Rows(0)("plandaten_bestand")) AndAlso dtProjekt.Rows(0)("plandaten_bestand") <> String.Empty Then
-                        CAFM_Objektbetreuer = TORTERIO.BLL.FMObjektLayer.GetCAFMObjektbetreuerByPNR(m_datasource, dtProjekt.Rows(0)("plandaten_bestand"))
+                        CAFM_Objektbetreuer = ISH.BLL.FMObjektLayer.GetCAFMObjektbetreuerByPNR(m_datasource, dtProjekt.Rows(0)("plandaten_bestand"))
                         cmdAbschliessenBestand.Enabled = False
                         cmdAufhebenBestand.Enabled = True
                     Else

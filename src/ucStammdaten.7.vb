@@ -26,7 +26,7 @@ Partial Public Class ucStammdaten
                     If m_Mode = PMMain.ModeEnum.Projektdaten Then
                         ' Projektdaten rows hold the project name in colName. Node overview rows
                         ' hold it in colProjektname.
-                        PMMain.p_Projektname = dgStamm.Rows(e.RowIndex).Cells("colname").Value
+                        PMMain.p_Projektname = dgStamm.Rows(e.RowIndex).Cells("colName").Value
                         PMMain.p_Projektnummer = dgStamm.Rows(e.RowIndex).Cells("colProjektnr").Value
                     Else
                         PMMain.p_Projektname = dgStamm.Rows(e.RowIndex).Cells("colProjektname").Value

@@ -17,8 +17,8 @@ Partial Public Class ucStammdaten
       If dgStamm.Columns(e.ColumnIndex).Name = "colinhalte" Then
         ' Each format of this cell queries the lookup entries for the row. The entries are joined
         ' with commas and the last comma is trimmed, so no entries give "".
-        Dim lookuptypid As String = dgStamm.Rows(e.RowIndex).Cells("colLookupTypid").Value
-        Dim rownumber As Integer = dgStamm.Rows(e.RowIndex).Cells("colAutoid").Value
+        Dim lookuptypid As String = dgStamm.Rows(e.RowIndex).Cells("colLookupTypId").Value
+        Dim rownumber As Integer = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
         Dim dt As DataTable = Dblayer.GetLookupeintraege(m_datasource, lookuptypid, rownumber)
         Dim x As String = ""
         For Each row2 As DataRow In dt.Rows()

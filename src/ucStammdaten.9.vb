@@ -1,12 +1,12 @@
 Option Strict Off
 Option Explicit On
-Imports TORTERIO.XMLStructure
-Imports TORTERIO.PlugInLib
+Imports ISH.XMLStructure
+Imports ISH.PlugInLib
 Imports WeifenLuo.WinFormsUI.Docking
 Imports System.Windows.Forms
-Imports TORTERIO.BLL.DRARALIO
-Imports TORTERIO.BLL.DRARALIO.FDoc
-Imports TORTERIO.RKVView.CommonUIControls.Tools
+Imports ISH.BLL.LROOE
+Imports ISH.BLL.LROOE.FDoc
+Imports ISH.RKVView.CommonUIControls.Tools
 
 Partial Public Class ucStammdaten
     Inherits System.Windows.Forms.UserControl
@@ -170,8 +170,8 @@ Partial Public Class ucStammdaten
 
             myParams(0) = "000000-000-000"
             Dim strErrormeldungen As String = ""
-            Dim ReportsPath As String = TORTERIO.PlugInLib.PlugInManager.ReportsPath
-            Dim PMmain As New FReports(ReportsPath, "PRO", myParams, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Modal, EnumReportAusgabe.Berichtsausgabe)
+            Dim ReportsPath As String = ISH.PlugInLib.PlugInManager.ReportsPath
+            Dim PMmain As New FReports(ReportsPath, "PRO", myParams, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Modal, EnumReportAusgabe.Berichtsausgabe)
             PMmain.Filter = FReports.FilterScope.Project
 
             ' Only these two modes open a report; any other mode returns without showing one.
@@ -213,8 +213,8 @@ Partial Public Class ucStammdaten
 
             Dim WriteAllowed As Boolean = False
             ' Rechte für die RKV-BK prüfen 
-            Dim policyProjekt As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("Projektmanagement", m_rkvID)
-            Dim policy As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Projektmanagement")
+            Dim policyProjekt As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("Projektmanagement", m_rkvID)
+            Dim policy As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Projektmanagement")
             ' VB evaluates And before Or, so a project-level write right is enough on its own,
             ' while the general right also needs GroupLevel.
             WriteAllowed = policyProjekt.AllowWrite Or policy.AllowWrite And policy.GroupLevel
@@ -222,10 +222,10 @@ Partial Public Class ucStammdaten
             ' The dialog gets WriteAllowed, so its write access follows the rights checked above.
             ' The second argument of each Get is the value used when the property is not set.
             Dim f As FDoc = New FDoc(m_datasource, m_PluginManager, m_CATID, 902, "000001-001", WriteAllowed) With {
-                    .DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente"),
-                    .DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify"),
-                    .DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120),
-                    .DocServerUse = TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)}
+                    .DocServerPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente"),
+                    .DocServerVerifyPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify"),
+                    .DocServerTimeOut = ISH.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120),
+                    .DocServerUse = ISH.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)}
 
             f.ShowDialog()
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.

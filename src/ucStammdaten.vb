@@ -1,13 +1,13 @@
-Imports TORTERIO.PMDataLib
+Imports ISH.PMDataLib
 Imports PMRuntime.ClientInterface
-Imports TORTERIO.PMBase.PlanStatusEnum
+Imports ISH.PMBase.PlanStatusEnum
 Imports PMEditWINLib.EXTFunc
 
 Imports OOSystem.StringExtensions
-Imports TORTERIO.PlugInLib
-Imports TORTERIO.XMLStructure
-Imports TORTERIO.TORTERIOObjectLibrary
-Imports TORTERIO.XMLStructure.XMLImportDObject.ImportInstance
+Imports ISH.PlugInLib
+Imports ISH.XMLStructure
+Imports ISH.ISHObjectLibrary
+Imports ISH.XMLStructure.XMLImportDObject.ImportInstance
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -56,7 +56,7 @@ Partial Public Class ucStammdaten
     Friend WithEvents lbNumUpDownJahr As Label
     Friend WithEvents lbTextbox4 As Label
     Friend WithEvents tbTextBox4 As TextBox
-    Friend WithEvents dgStamm As TORTERIO.TORTERIO_DataGridView
+    Friend WithEvents dgStamm As ISH.ISH_DataGridView
     Friend WithEvents cmdSchnelleUebersicht As Button
     Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
     Friend WithEvents cmdAbschliessen As Button
@@ -84,12 +84,12 @@ Partial Public Class ucStammdaten
     ''' </summary>
     Public Shared DarfgewechseltWerden As Boolean = True
     Private m_Mode As PMMain.ModeEnum
-    Private m_datasource As TORTERIODataSource
+    Private m_datasource As ISHDataSource
     Private m_dt As DataTable
     Private m_rkvID As String
     Private m_pnr As String
     Private m_pnr_Planbestand As String
-    Private m_SecPolicy As DRARALIOSecurityPolicy
+    Private m_SecPolicy As LROOESecurityPolicy
     ''' <summary>
     ''' Nullable, so it is Nothing until first assigned; readers must test HasValue before using
     ''' the time.
