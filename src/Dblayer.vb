@@ -267,12 +267,12 @@ Public Class Dblayer
     ''' The project's PSP elements of one year (or summed over all years with alle): a label row, the
     ''' UH (LIG) elements, "GBM-Projekte", the LH (GBM) elements, "Summe LIG und GBM-Projekte", then
     ''' the elements of both summed by their key after the two-letter prefix ("LG.12.0034" and
-    ''' "GB.12.0034" give "12.0034"). lhuh "LH" or "UH" leaves out the other kind's elements.
+    ''' "GB.12.0034" give "Summe 12.0034"). lhuh "LH" or "UH" leaves out the other kind's elements.
     ''' </summary>
     Public Shared Function GetKostenuebersicht(ds As ISHDataSource, projektnr As Object, lhuh As String, jahr As String, alle As Boolean) As DataTable
         Dim prefix As String = If(alle, "Alle", "")
         Dim gesamt As String = If(alle, " Gesamt", "")
-        Dim element As String = "select {1}, substr('            ', 1, 2 * (length({2}) - length(replace({2}, '.', '')))) || {2}, max(projektdefinition), max(projektbezeichnung), " &
+        Dim element As String = "select {1}, substr('            ', 1, 2 * (length({2}) - length(replace({2}, '.', '')))) || '{4}' || {2}, max(projektdefinition), max(projektbezeichnung), " &
             "sum(budget), null, sum(schaetzkosten), sum(auftragsstand), sum(obligo), sum(zu_vergeben), sum(abg_sachkosten), sum(abg_gesamt), min(autoid), '" &
             prefix & "{0}', {2}, max(length(PSP_Element_Identifikation)) from T_BAUP_SAP_PROJEKTE " &
             "where projektnr=@p0 and (@p3=1 or jahr=@p1) and (@p2='beide' or unterscheidung=@p2 or '{0}'='Ges') {3} group by {2} union all "
@@ -280,11 +280,11 @@ Public Class Dblayer
         Dim sql As String = "select 0 as sortierung, 'LIG-Projekte" & gesamt & "' as anzeige_tiefe, null as projektdefinition, null as projektbezeichnung, null as budget, " &
             "null as budgetconvert, null as schaetzkosten, null as auftragsstand, null as obligo, null as zu_vergeben, null as abg_sachkosten, null as abg_Gesamt, " &
             "null as lookupid, '" & prefix & "UH' as unterscheidung, '' as PSP_Element_Identifikation, 1 as laenge union all " &
-            String.Format(element, "UH", 1, "PSP_Element_Identifikation", "and unterscheidung='UH'") &
+            String.Format(element, "UH", 1, "PSP_Element_Identifikation", "and unterscheidung='UH'", "") &
             String.Format(label, "GBM-Projekte", 2, "LH") &
-            String.Format(element, "LH", 3, "PSP_Element_Identifikation", "and unterscheidung='LH'") &
+            String.Format(element, "LH", 3, "PSP_Element_Identifikation", "and unterscheidung='LH'", "") &
             String.Format(label, "Summe LIG und GBM-Projekte", 4, "Ges") &
-            String.Format(element, "Ges", 5, "substr(PSP_Element_Identifikation, 4)", "")
+            String.Format(element, "Ges", 5, "substr(PSP_Element_Identifikation, 4)", "", "Summe ")
         Return Query(ds, sql.Substring(0, sql.Length - " union all ".Length) & " order by sortierung, PSP_Element_Identifikation", projektnr, CInt(jahr), lhuh, If(alle, 1, 0))
     End Function
 

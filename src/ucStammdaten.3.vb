@@ -287,6 +287,7 @@ Partial Public Class ucStammdaten
             PMMain.AddTextboxColumnToDG(dgStamm, "colBezeichnung", "Bezeichnung", "bezeichnung", 250, 200, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft)
             PMMain.AddTextboxColumnToDG(dgStamm, "colJahr", "Jahr", "jahr", 4, 40, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft)
             PMMain.AddTextboxColumnToDG(dgStamm, "colFaktor", "Verkettungsfaktor", "faktor", 10, 130, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleRight)
+            PMMain.dgAddDeleteColumn(dgStamm)
 
             PMMain.AddTextboxColumnToDG(dgStamm, "colAutoId", "autoid", "autoid", 100, 10, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft)
             ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgStamm)

@@ -79,6 +79,14 @@ Public Module TestHost
         GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {args})
     End Sub
 
+    ''' <summary>Types text into a grid cell as a user does and leaves the row, so the edit is committed.</summary>
+    Public Sub EditCell(grid As DataGridView, column As String, row As Integer, text As String)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        If grid.EndEdit() Then CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).EndCurrentEdit()
+    End Sub
+
     Public Function Table(ds As ISHDataSource, sql As String) As DataTable
         Return ds.RunQuery(sql)
     End Function
