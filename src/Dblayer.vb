@@ -235,12 +235,14 @@ Public Class Dblayer
         Execute(ds, "insert into T_BAUP_LOOKUP (pautoid, lookuptyp, lookupeintrag, prioritaet) values (@p0, 'BZG', @p1, @p2)", parentID, text, CInt(prioritaet))
     End Sub
 
-    ''' <summary>Project 0 renames and re-prioritises the entry; a project stores its value of the entry.</summary>
+    ''' <summary>Project 0 renames and re-prioritises the entry; a project stores its value of the entry, "" none.</summary>
     Public Shared Sub UpdateBezugsgroesse(ds As ISHDataSource, wert As Object, autoid As Object, projektID As Integer, prioritaet As Object)
         If projektID = 0 Then
             Execute(ds, "update T_BAUP_LOOKUP set lookupeintrag=@p0, prioritaet=@p1 where autoid=@p2", wert, prioritaet, autoid)
-        ElseIf Execute(ds, "update T_BAUP_LOOKUPWERTE set wert=@p0 where lookupid=@p1 and projektid=@p2", Zahl(wert), autoid, projektID) = 0 Then
-            Execute(ds, "insert into T_BAUP_LOOKUPWERTE (wert, lookupid, projektid) values (@p0, @p1, @p2)", Zahl(wert), autoid, projektID)
+        ElseIf wert.ToString = "" Then
+            DeleteBezugsgroesseWert(ds, CInt(autoid), projektID, False)
+        ElseIf Execute(ds, "update T_BAUP_LOOKUPWERTE set wert=@p0 where lookupid=@p1 and projektid=@p2", wert, autoid, projektID) = 0 Then
+            Execute(ds, "insert into T_BAUP_LOOKUPWERTE (wert, lookupid, projektid) values (@p0, @p1, @p2)", wert, autoid, projektID)
         End If
     End Sub
 

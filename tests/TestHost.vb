@@ -12,6 +12,13 @@ Public Module TestHost
     ''' <summary>A new database from the schema files, as admin (GroupLevel 100, write) in de-DE.</summary>
     Public Function NewDatabase(Optional seed As String = "") As ISHDataSource
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
+        For Each timer As Windows.Forms.Timer In Timers
+            timer.Stop()
+        Next
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList
+            form.Close()
+        Next
+        Messages.Clear()
         SetRole(100, True)
         ISH.PropertyService.Settings("User.PNR") = "0012345"
         PMMain.pSuchparameter = ""
@@ -42,6 +49,7 @@ Public Module TestHost
     End Function
 
     Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly Timers As New List(Of Windows.Forms.Timer)
 
     ''' <summary>
     ''' Answers the next modal dialogs in turn: each handler gets the open dialog and returns the
@@ -49,13 +57,15 @@ Public Module TestHost
     ''' </summary>
     Public Sub Answer(ParamArray handlers() As Func(Of Form, DialogResult))
         Dim queue As New Queue(Of Func(Of Form, DialogResult))(handlers)
+        Dim handled As New HashSet(Of Form)
         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        Timers.Add(timer)
         AddHandler timer.Tick, Sub()
-                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
-                                   If dialog Is Nothing Then Return
-                                   If queue.Count = 0 Then timer.Stop() : Return
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso Not handled.Contains(f))
+                                   If dialog Is Nothing OrElse queue.Count = 0 Then Return
+                                   handled.Add(dialog)
+                                   If queue.Count = 1 Then timer.Stop()
                                    dialog.DialogResult = queue.Dequeue()(dialog)
-                                   If queue.Count = 0 Then timer.Stop()
                                End Sub
         timer.Start()
     End Sub
