@@ -29,15 +29,21 @@ Namespace ISH.BLL.Persons
         Public Function ShowSelector(owner As IWin32Window) As DialogResult
             Dim list As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
             For Each row As DataRow In m_ds.RunQuery("select pnr, ident from t_fms_person order by ident").Rows
-                list.Items.Add(New KeyValuePair(Of String, String)(row("pnr").ToString, row("ident").ToString))
+                list.Items.Add(New Person With {.Pnr = row("pnr").ToString, .Ident = row("ident").ToString})
             Next
-            AddHandler list.Format, Sub(sender As Object, e As ListControlConvertEventArgs) e.Value = CType(e.ListItem, KeyValuePair(Of String, String)).Value
             Using dialog As New PickerForm("Personen auswählen", list)
                 Dim result As DialogResult = dialog.ShowDialog(owner)
-                PNRs = String.Concat(list.CheckedItems.Cast(Of KeyValuePair(Of String, String)).Take(m_maxCount).Select(Function(p) p.Key & ";"))
+                PNRs = String.Concat(list.CheckedItems.Cast(Of Person).Take(m_maxCount).Select(Function(p) p.Pnr & ";"))
                 Return result
             End Using
         End Function
+
+        Private Class Person
+            Public Pnr, Ident As String
+            Public Overrides Function ToString() As String
+                Return Ident
+            End Function
+        End Class
     End Class
 End Namespace
 
