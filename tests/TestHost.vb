@@ -97,6 +97,14 @@ Public Module TestHost
         If grid.EndEdit() Then CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).EndCurrentEdit()
     End Sub
 
+    ''' <summary>Formats a grid cell as the grid does before painting it; returns the shown value and style.</summary>
+    Public Function Format(grid As DataGridView, column As String, row As Integer) As DataGridViewCellFormattingEventArgs
+        Dim cell As DataGridViewCell = grid.Rows(row).Cells(column)
+        Dim args As New DataGridViewCellFormattingEventArgs(cell.ColumnIndex, row, cell.Value, GetType(String), New DataGridViewCellStyle)
+        GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {args})
+        Return args
+    End Function
+
     Public Function Table(ds As ISHDataSource, sql As String) As DataTable
         Return ds.RunQuery(sql)
     End Function
