@@ -61,11 +61,17 @@ Public Module TestHost
         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
         Timers.Add(timer)
         AddHandler timer.Tick, Sub()
-                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso Not handled.Contains(f))
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f))
                                    If dialog Is Nothing OrElse queue.Count = 0 Then Return
                                    handled.Add(dialog)
                                    If queue.Count = 1 Then timer.Stop()
-                                   dialog.DialogResult = queue.Dequeue()(dialog)
+                                   Try
+                                       Application.DoEvents()
+                                       dialog.DialogResult = queue.Dequeue()(dialog)
+                                   Catch ex As Exception
+                                       Messages.Add(ex.ToString)
+                                       dialog.DialogResult = DialogResult.Cancel
+                                   End Try
                                End Sub
         timer.Start()
     End Sub

@@ -9,6 +9,40 @@ Namespace ISH
         Public Sub Fill(view As DataView)
             DataSource = view
         End Sub
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New BoundRowCollection(Me)
+        End Function
+
+        ''' <summary>Removing a bound row deletes its item from the data source, as the host's grid does (Mono's keeps it).</summary>
+        Private Class BoundRowCollection
+            Inherits DataGridViewRowCollection
+
+            Public Sub New(grid As DataGridView)
+                MyBase.New(grid)
+            End Sub
+
+            Public Overrides Sub RemoveAt(index As Integer)
+                Dim item As DataRowView = TryCast(Me(index).DataBoundItem, DataRowView)
+                If item Is Nothing Then MyBase.RemoveAt(index) Else item.Delete()
+            End Sub
+        End Class
+
+        Private m_inCellValueChanged As Boolean
+
+        ''' <summary>
+        ''' A handler that rebinds the grid ends the edit under way; Mono's grid then commits the cell
+        ''' again and raises CellValueChanged anew. As in the host's grid, that commit raises nothing.
+        ''' </summary>
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            If m_inCellValueChanged Then Return
+            m_inCellValueChanged = True
+            Try
+                MyBase.OnCellValueChanged(e)
+            Finally
+                m_inCellValueChanged = False
+            End Try
+        End Sub
     End Class
 
     ''' <summary>A text box that filters the rows bound to its Datagrid once typing pauses.</summary>
