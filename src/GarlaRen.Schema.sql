@@ -9,8 +9,8 @@ create table T_BAUP_KATEGORIEN (autoid integer primary key, prioritaet integer, 
 -- Entries of a category (pautoid = its autoid, lookuptyp = its autoid) and, with pautoid 0 and
 -- lookuptyp 'BZG', the reference quantities.
 create table T_BAUP_LOOKUP (autoid integer primary key, pautoid integer, lookuptyp text, lookupeintrag text, langtext text, prioritaet integer);
--- A project's value of a lookup entry, as typed (decimal comma); an entry with values is in use.
-create table T_BAUP_LOOKUPWERTE (autoid integer primary key, projektid integer, lookupid integer, wert text);
+-- A project's value of a lookup entry, as typed (decimal comma); an entry in use cannot be deleted.
+create table T_BAUP_LOOKUPWERTE (autoid integer primary key, projektid integer, lookupid integer references T_BAUP_LOOKUP (autoid), wert text);
 create table T_BAUP_PLANDATEN (autoid integer primary key, projektid integer, datum datetime, bezeichnung text, bemerkung text);
 create table T_BAUP_REFERATSLEITER (autoid integer primary key, ReferatsleiterPNR text);
 create table T_BAUP_REFERATSLEITER_ZUW (autoid integer primary key, referatsleiterid integer, pnr text);

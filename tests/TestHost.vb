@@ -23,7 +23,7 @@ Public Module TestHost
         ISH.PropertyService.Settings("User.PNR") = "0012345"
         PMMain.pSuchparameter = ""
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
-        Dim ds As New ISHDataSource(IO.Path.GetTempFileName() & ".db", IO.Path.Combine(folder, "GarlaRen.Schema.sql"), IO.Path.Combine(folder, "ISH.Schema.sql"))
+        Dim ds As New ISHDataSource(IO.Path.Combine(IO.Path.GetTempPath(), "garlaren-test-" & Guid.NewGuid.ToString("N") & ".db"), IO.Path.Combine(folder, "GarlaRen.Schema.sql"), IO.Path.Combine(folder, "ISH.Schema.sql"))
         PlugInManager.Instance.DataSource = ds
         If seed <> "" Then ds.ExcecuteNonQuery(seed)
         Return ds

@@ -22,7 +22,7 @@ Public Module Program
         Dim ds As ISHDataSource = OpenDatabase(ISH.PropertyService.Get("Database", "garlaren.db"))
         Dim projektID As Integer = If(args.Length > 1, CInt(args(1)), 0)
         Dim rkvID As String = If(args.Length > 2, args(2), "ka")
-        Dim form As New Form With {.Text = "GarlaRen - " & args(0), .Size = New Drawing.Size(1400, 800)}
+        Dim form As New Form With {.Text = "GarlaRen - " & args(0), .Size = New Drawing.Size(1200, 750)}
         Dim view As Control = CreateView(ds, args(0), projektID, rkvID)
         view.Dock = DockStyle.Fill
         form.Controls.Add(view)

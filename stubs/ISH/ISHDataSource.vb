@@ -17,12 +17,13 @@ Namespace ISH.XMLStructure
     Public Class ISHDataSource
         Private ReadOnly m_connection As SqliteConnection
 
-        ''' <summary>Opens the file; a new file gets the tables of each schema file given.</summary>
+        ''' <summary>Opens the file, foreign keys enforced as by SQL Server; a new file gets the tables of each schema file given.</summary>
         Public Sub New(file As String, ParamArray schemaFiles() As String)
             SqliteFunction.RegisterFunction(GetType(GetDateFunction))
             Dim isNew As Boolean = Not IO.File.Exists(file)
             m_connection = New SqliteConnection("Data Source=" & file)
             m_connection.Open()
+            ExcecuteNonQuery("PRAGMA foreign_keys = ON")
             If isNew Then
                 For Each schema As String In schemaFiles
                     ExcecuteNonQuery(IO.File.ReadAllText(schema))
