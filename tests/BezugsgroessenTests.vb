@@ -36,7 +36,6 @@ Public Class BezugsgroessenTests
         Assert.Equal("Bezugsgrößen abschließen", uc.cmdAbschliessen.Text)
         Assert.True(uc.cmdQuittierungAufheben.Visible)
 
-        Messages.Clear()
         Answer(MessageBox(DialogResult.OK))
         uc.dgStamm.CurrentCell = uc.dgStamm.Rows(0).Cells("colEingabewert")
         uc.dgStamm.BeginEdit(True)

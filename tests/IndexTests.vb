@@ -20,7 +20,6 @@ Public Class IndexTests
         Assert.Equal("3", uc.tbMonat.Text)
         Assert.Equal(101D, CDbl(uc.dgStamm.Rows(0).Cells("colDurchschnitt").Value))
         uc.tbTextbox1.Text = "abc"
-        Messages.Clear()
         Answer(MessageBox(DialogResult.OK))
         uc.cmdAdd.PerformClick()
         Assert.Equal({"Baukostenindex muss eine Zahl sein."}, Messages)
@@ -57,7 +56,6 @@ Public Class IndexTests
                              "insert into T_BAUP_INDEX (jahr, monat, baukostenindex) values (2025, 1, 100)")
         Dim uc = Stammdaten(ds, PMMain.ModeEnum.IndexGrunddaten)
         uc.tbJahr.Value = 2025
-        Messages.Clear()
         Answer(MessageBox(DialogResult.OK))
         uc.cmdAdd.PerformClick()
         Assert.Equal({"Das Eingabefeld muß korrekt ausgefüllt werden. "}, Messages)

@@ -5,7 +5,6 @@ Public Class KategorienTests
         Dim ds = NewDatabase("insert into T_BAUP_LOOKUP (pautoid, lookuptyp, lookupeintrag) values (900, '900', 'Neubau'), (900, '900', 'Umbau')")
         Dim uc = Stammdaten(ds, PMMain.ModeEnum.Kategorien)
         Assert.Equal(2D, uc.tbJahr.Value)
-        Messages.Clear()
         Answer(MessageBox(DialogResult.OK))
         uc.cmdAdd.PerformClick()
         Assert.Equal({"Felder müssen korrekt ausgefüllt werden. "}, Messages)
@@ -43,7 +42,6 @@ Public Class KategorienTests
                              "insert into T_BAUP_LOOKUPWERTE (projektid, lookupid) values (1, 2)")
         Dim uc = Stammdaten(ds, PMMain.ModeEnum.Kategorien)
         Dim lookup As FLookup = Nothing
-        Messages.Clear()
         Answer(Function(dialog)
                    lookup = CType(dialog, FLookup)
                    Assert.Equal(2, lookup.dglookup.Rows.Count)
