@@ -19,6 +19,7 @@ Public Module TestHost
             form.Close()
         Next
         Messages.Clear()
+        Watchdog.Start()
         SetRole(100, True)
         ISH.PropertyService.Settings("User.PNR") = "0012345"
         PMMain.pSuchparameter = ""
@@ -50,6 +51,24 @@ Public Module TestHost
 
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly Timers As New List(Of Windows.Forms.Timer)
+    Private ReadOnly Seen As New Dictionary(Of Form, Date)
+
+    ''' <summary>Closes a dialog that no test answers within 10 s, so a run never hangs on it.</summary>
+    Private ReadOnly Watchdog As Windows.Forms.Timer = CreateWatchdog()
+
+    Private Function CreateWatchdog() As Windows.Forms.Timer
+        Dim timer As New Windows.Forms.Timer With {.Interval = 1000}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
+                                       If Not Seen.ContainsKey(dialog) Then Seen(dialog) = Now
+                                       If Now - Seen(dialog) > TimeSpan.FromSeconds(10) Then
+                                           Messages.Add("unbeantwortet: " & MessageText(dialog))
+                                           dialog.DialogResult = DialogResult.Cancel
+                                       End If
+                                   Next
+                               End Sub
+        Return timer
+    End Function
 
     ''' <summary>
     ''' Answers the next modal dialogs in turn: each handler gets the open dialog and returns the
