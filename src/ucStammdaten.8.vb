@@ -432,11 +432,11 @@ Partial Public Class ucStammdaten
       ' 1, and month 5 gives month 6 of year j. A failed query or conversion ends in the message
       ' below.
       If m = 12 Then
-        tbMonat.Text = 1
-        tbJahr.Text = j + 1
+        tbMonat.Value = 1
+        tbJahr.Value = j + 1
       Else
-        tbMonat.Text = m + 1
-        tbJahr.Text = j
+        tbMonat.Value = m + 1
+        tbJahr.Value = j
 
       End If
     Catch ex As Exception

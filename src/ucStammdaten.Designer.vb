@@ -83,11 +83,11 @@ Partial Class ucStammdaten
         Me.TableLayoutPanel1.Controls.Add(Me.picFilter, 5, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.dgStamm, 0, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel2, 0, 6)
-        Me.TableLayoutPanel1.Controls.Add(Me.Panel3, 2, 7)
+        Me.TableLayoutPanel1.Controls.Add(Me.Panel3, 0, 8)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.RowCount = 8
+        Me.TableLayoutPanel1.RowCount = 9
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 10.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 38.0!))
@@ -519,7 +519,7 @@ Partial Class ucStammdaten
         'Panel3
         '
         Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 4)
+        Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 6)
         Me.Panel3.Controls.Add(Me.cmdAufhebenBestand)
         Me.Panel3.Controls.Add(Me.llDokumente)
         Me.Panel3.Controls.Add(Me.cmdQuittierungAufheben)

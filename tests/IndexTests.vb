@@ -2,13 +2,13 @@ Public Class IndexTests
 
     <Fact>
     Public Sub Indexverwaltung_AddsTypedIndexForNextPeriod()
-        Dim ds = NewDatabase("insert into T_BAUP_INDEX (jahr, monat, baukostenindex) values (2025, 12, 110)")
+        Dim ds = NewDatabase("insert into T_BAUP_INDEX (jahr, monat, baukostenindex) values (2024, 12, 110)")
         Dim uc = Stammdaten(ds, PMMain.ModeEnum.Indexverwaltung)
         Assert.Equal("1", uc.tbMonat.Text)
-        Assert.Equal(2026D, uc.tbJahr.Value)
-        uc.tbTextbox1.Text = "112.5"
+        Assert.Equal(2025D, uc.tbJahr.Value)
+        uc.tbTextbox1.Text = "108.9"
         uc.cmdAdd.PerformClick()
-        Assert.Equal(112.5, CDbl(Table(ds, "select baukostenindex from T_BAUP_INDEX where jahr=2026 and monat=1").Rows(0)(0)))
+        Assert.Equal(108.9, CDbl(Table(ds, "select baukostenindex from T_BAUP_INDEX where jahr=2025 and monat=1").Rows(0)(0)))
         Assert.Equal(2, uc.dgStamm.Rows.Count)
         Assert.Equal("2", uc.tbMonat.Text)
     End Sub
@@ -29,9 +29,9 @@ Public Class IndexTests
         Assert.True(uc.cmdSave.Enabled)
         uc.cmdClose.PerformClick()
         Assert.Equal(102D, CDbl(uc.dgStamm.Rows(0).Cells("colIndex").Value))
-        EditCell(uc.dgStamm, "colIndex", 0, "104,5")
+        EditCell(uc.dgStamm, "colIndex", 0, "104,3")
         uc.cmdSave.PerformClick()
-        Assert.Equal(104.5, CDbl(Table(ds, "select baukostenindex from T_BAUP_INDEX where monat=2").Rows(0)(0)))
+        Assert.Equal(104.3, CDbl(Table(ds, "select baukostenindex from T_BAUP_INDEX where monat=2").Rows(0)(0)))
         Assert.False(uc.cmdSave.Enabled)
     End Sub
 

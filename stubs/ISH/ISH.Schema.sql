@@ -12,5 +12,5 @@ create table T_FMS_ZEICHNUNGEN (Id integer primary key, LIEGID text, Wirtschafts
   RKV_KEY text, ClassId integer);
 create table T_PROJEKT_GRUPPEN (GROUP_UID uniqueidentifier primary key, PROJECT_ID integer, NAME text, CHUID integer, CHDAT datetime);
 create table T_PROJEKT_GRUPPEN_ZUW (PROJECT_ID integer, GROUP_UID uniqueidentifier, ASSIGN_TYPE integer, ASSIGN_VALUE text);
-create table T_FMS_RAUM (autoid integer primary key, rkv_id text, raumnr text, nettoflaeche real, bruttoflaeche real);
+create table T_FMS_RAUM (autoid integer primary key, rkv_id text, raumnr text, nettoflaeche float, bruttoflaeche float);
 create table T_FMS_CAFM_BETREUER (rkv_id text primary key, pnr text);
