@@ -246,8 +246,8 @@ Public Class ucProjektZuweisung
     End Sub
 
     ''' <summary>
-    ''' Replaces the whole stored assignment of this type for the selected group with the values now
-    ''' in the grid plus additionalValue. Example: grid rows 12 and 7 with additionalValue "30"
+    ''' Replaces the whole stored assignment of this type for the selected group with the values bound
+    ''' to the grid, shown or filtered out, plus additionalValue. Example: grid rows 12 and 7 with additionalValue "30"
     ''' store "12;7;30", and an empty grid with "30" stores "30". Duplicates are not filtered, so
     ''' adding an id already in the grid stores it twice.
     ''' </summary>
@@ -255,8 +255,8 @@ Public Class ucProjektZuweisung
         If SelectedGroupUid.HasValue Then
             'Konkatenier alle Werte
             Dim value As String = String.Empty
-            For Each row As DataGridViewRow In dg.Rows
-                value &= row.Cells(valCol).Value.ToString & ";"
+            For Each row As DataRow In CType(dg.DataSource, DataTable).Select()
+                value &= row(dg.Columns(valCol).DataPropertyName).ToString & ";"
             Next
             ' Drops the separator left after the last row.
             If value.EndsWith(";") Then value = value.TrimEnd(";"c)
@@ -379,7 +379,7 @@ Public Class ucProjektZuweisung
             If String.IsNullOrWhiteSpace(groupName) Then
                 MsgBox("Der Gruppenname darf nicht leer sein!", MsgBoxStyle.Exclamation)
                 ' A blank name is not saved, and the pending edit on the bound row is reverted.
-                CType(dgZuweisungen.Rows(e.RowIndex).DataBoundItem, DataRow).RejectChanges()
+                CType(dgZuweisungen.Rows(e.RowIndex).DataBoundItem, DataRowView).Row.RejectChanges()
             Else
                 FMProjektDigitaleBaustelle.SetOrUpdateProjectGroup(m_ds, PlugInManager.Instance.SecurityProvider.CurrentUser.ID, m_ProjektID, CType(dgZuweisungen.Rows(e.RowIndex).Cells("colGroupUID").Value, Guid), groupName)
                 ' Rebinding replaces all rows, so the edited group does not stay selected.

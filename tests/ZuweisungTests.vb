@@ -128,6 +128,7 @@ Public Class ZuweisungTests
         EditCell(uc.dgZuweisungen, "colName", 0, " ")
         Assert.Equal({"Der Gruppenname darf nicht leer sein!"}, Messages)
         Assert.Equal("Ausbau", Table(ds, "select NAME from T_PROJEKT_GRUPPEN").Rows(0)(0))
+        Assert.Equal({"Ausbau"}, Liste(uc.dgZuweisungen, "colName"))
     End Sub
 
     <Fact>
@@ -140,7 +141,7 @@ Public Class ZuweisungTests
     End Sub
 
     <Fact>
-    Public Sub FilterBox_FiltersItsGridAfterDelay()
+    Public Sub FilterBox_FiltersItsGridAfterDelayAndAssignmentsKeepHiddenEntries()
         Dim ds = NewDatabase(Daten)
         FMProjektDigitaleBaustelle.SetOrUpdateProjectGroup(ds, 1, 1, Guid.Empty, "Rohbau")
         Dim uid = CType(Table(ds, "select GROUP_UID from T_PROJEKT_GRUPPEN").Rows(0)(0), Guid)
@@ -153,5 +154,10 @@ Public Class ZuweisungTests
             Application.DoEvents()
         End While
         Assert.Equal({"Elektro GmbH"}, Liste(uc.dgFirmen, "colFirmaName"))
+        ClickCell(uc.dgFirmen, "colDelete", 0)
+        Assert.Equal("1", Zuweisung(ds, FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Firmen))
+        Answer(PickFirma(2))
+        uc.cmdZuweisung.PerformClick()
+        Assert.Equal("1;2", Zuweisung(ds, FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Firmen))
     End Sub
 End Class

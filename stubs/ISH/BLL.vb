@@ -136,10 +136,10 @@ Namespace ISH.QRCode
             Medium
         End Enum
 
-        ''' <summary>The text as QR code; a scale of 0 or less means 10 pixels a module.</summary>
+        ''' <summary>The text as QR code; a scale of 0 or less draws it about 300 pixels wide.</summary>
         Public Shared Function GetQRCode(text As String, scale As Double, border As BorderSize) As Image
             Using generator As New QRCoder.QRCodeGenerator, data As QRCoder.QRCodeData = generator.CreateQrCode(text, QRCoder.QRCodeGenerator.ECCLevel.Q), code As New QRCoder.QRCode(data)
-                Return code.GetGraphic(If(scale > 0, CInt(scale), 10), Color.Black, Color.White, True)
+                Return code.GetGraphic(If(scale > 0, CInt(scale), Math.Max(1, 300 \ data.ModuleMatrix.Count)), Color.Black, Color.White, True)
             End Using
         End Function
     End Class

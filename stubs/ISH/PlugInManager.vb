@@ -31,6 +31,7 @@ Namespace ISH.PlugInLib
         ''' <summary>
         ''' Shows the host's drawing files (those whose DWF ends with an entry of filter, all when it
         ''' is empty) with check boxes; each BeforeCheck goes to handler with the event as sender.
+        ''' Cancelling unchecks the checked drawings, so the handler hears them taken back.
         ''' </summary>
         Public Sub SelectDrawingFiles(filter As List(Of String), expandAll As Boolean, handler As TreeViewEventHandler)
             Dim tree As New TreeView With {.CheckBoxes = True, .Dock = DockStyle.Fill}
@@ -43,7 +44,11 @@ Namespace ISH.PlugInLib
             If expandAll Then tree.ExpandAll()
             AddHandler tree.BeforeCheck, Sub(sender As Object, e As TreeViewCancelEventArgs) handler(e, Nothing)
             Using dialog As New PickerForm("Pläne auswählen", tree)
-                dialog.ShowDialog()
+                If dialog.ShowDialog() <> DialogResult.OK Then
+                    For Each node As TreeNode In tree.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Where(Function(n) n.Checked).ToList
+                        node.Checked = False
+                    Next
+                End If
             End Using
         End Sub
     End Class
