@@ -5,7 +5,7 @@ Partial Public Class ucStammdaten
     Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
-    ''' Builds the panel for m_Mode. Any exception stops setup where it occurs and shows nothing.
+    ''' Builds the panel for m_Mode. Any exception stops setup where it occurs and is shown.
     ''' The filter, Loaddaten, LoadBerechtigung and the tbJahr handler are then skipped.
     ''' </summary>
     Private Sub ucStammdaten_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -235,12 +235,12 @@ Partial Public Class ucStammdaten
             ' this line earlier makes the handler run during Load.
             AddHandler tbJahr.ValueChanged, AddressOf tbJahr_ValueChanged
         Catch ex As Exception
-
+            MsgBox("Fehler beim Aufbau der Ansicht. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     ''' <summary>
     ''' Fills cbKostenLhUh with the Referatsleiter entries. The left join keeps entries with no
-    ''' matching person, and their ident is null. On error the Catch is empty and the combo stays
+    ''' matching person, and their ident is null. On error a message is shown and the combo stays
     ''' unfilled.
     ''' </summary>
     Private Sub LoadComboReferatsleiter()
@@ -255,7 +255,7 @@ Partial Public Class ucStammdaten
             cbKostenLhUh.DisplayMember = "ident"
             cbKostenLhUh.DataSource = tabl
         Catch ex As Exception
-
+            MsgBox("Fehler beim Laden der Referatsleitung. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub LoadStrukturIndexverwaltung()

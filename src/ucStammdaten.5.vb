@@ -150,18 +150,18 @@ Partial Public Class ucStammdaten
                 For Each dr As DataRow In dtcopy.Rows
                     ' Exactly one dot in the ID marks a first-level element, e.g. "AB.12"
                     ' splits into 2 parts, so 2 - 1 = 1. The LH and UH totals are assigned,
-                    ' not added, so the last matching row wins.
+                    ' not added, so the last matching row wins. Costs not booked (NULL) count as 0.
                     If dr("PSP_Element_Identifikation").Split(".").Length - 1 = 1 Then
 
                         'Referat der SG100-Maßnahme auslesen (und Summierung der anderen Referate)
                         If dr("unterscheidung") = "LH" Or dr("unterscheidung") = "AlleLH" Then
-                            m_SchaetzkLH = (dr.Item("schaetzkosten"))
-                            m_SachkLH = (dr.Item("abg_sachkosten"))
-                            m_gesLH = (dr.Item("abg_gesamt"))
+                            m_SchaetzkLH = If(IsDBNull(dr.Item("schaetzkosten")), 0, dr.Item("schaetzkosten"))
+                            m_SachkLH = If(IsDBNull(dr.Item("abg_sachkosten")), 0, dr.Item("abg_sachkosten"))
+                            m_gesLH = If(IsDBNull(dr.Item("abg_gesamt")), 0, dr.Item("abg_gesamt"))
                         ElseIf dr("unterscheidung") = "UH" Or dr("unterscheidung") = "AlleUH" Then
-                            m_SchaetzkUH = (dr.Item("schaetzkosten"))
-                            m_SachkUH = (dr.Item("abg_sachkosten"))
-                            m_gesUH = (dr.Item("abg_gesamt"))
+                            m_SchaetzkUH = If(IsDBNull(dr.Item("schaetzkosten")), 0, dr.Item("schaetzkosten"))
+                            m_SachkUH = If(IsDBNull(dr.Item("abg_sachkosten")), 0, dr.Item("abg_sachkosten"))
+                            m_gesUH = If(IsDBNull(dr.Item("abg_gesamt")), 0, dr.Item("abg_gesamt"))
                         ElseIf dr("unterscheidung") = "Ges" Or dr("unterscheidung") = "AlleGes" Then
                             'nur für die Summierung --> die anderen Referate müssen aufsummiert werden
                         End If
@@ -187,9 +187,9 @@ Partial Public Class ucStammdaten
                         If dr.Item("PSP_Element_Identifikation").ToString.Length = 2 Then
 
 
-                            m_SchaetzkGes += dr.Item("schaetzkosten")
-                            m_SachkGes += dr.Item("abg_sachkosten")
-                            m_gesGes += dr.Item("abg_gesamt")
+                            m_SchaetzkGes += If(IsDBNull(dr.Item("schaetzkosten")), 0, dr.Item("schaetzkosten"))
+                            m_SachkGes += If(IsDBNull(dr.Item("abg_sachkosten")), 0, dr.Item("abg_sachkosten"))
+                            m_gesGes += If(IsDBNull(dr.Item("abg_gesamt")), 0, dr.Item("abg_gesamt"))
 
                         End If
                     End If

@@ -17,8 +17,7 @@ Partial Public Class ucStammdaten
 
     Private Sub LoadBerechtigung()
 
-        ' Any exception ends the permission setup silently and leaves the controls as they were
-        ' set up to that point.
+        ' Any exception ends the permission setup; it is shown and all editing is locked.
         Try
             Dim t_bearbeiter As String = ""
             Dim t_pnr As String = ""
@@ -165,7 +164,8 @@ Partial Public Class ucStammdaten
             End If
 
         Catch ex As Exception
-
+            MsgBox("Fehler beim Prüfen der Berechtigung. " & ex.Message, MsgBoxStyle.Critical)
+            KeineBerechtigung()
         End Try
 
     End Sub
@@ -440,7 +440,7 @@ Partial Public Class ucStammdaten
             End If
 
         Catch ex As Exception
-
+            MsgBox("Fehler in der Funktion Abschliessen " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -493,7 +493,7 @@ Partial Public Class ucStammdaten
             LoadComboReferatsleiter()
 
         Catch ex As Exception
-
+            MsgBox("Fehler beim Hinzufügen des Referatsleiters " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -506,7 +506,7 @@ Partial Public Class ucStammdaten
             End If
             LoadComboReferatsleiter()
         Catch ex As Exception
-
+            MsgBox("Fehler beim Löschen des Referatsleiters " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub

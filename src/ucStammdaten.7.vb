@@ -41,7 +41,7 @@ Partial Public Class ucStammdaten
                     Me.Controls.Add(mybuasue)
                     mybuasue.Dock = DockStyle.Fill
                     RaiseEvent EvLoadTree(Me, Nothing)
-                ElseIf m_Mode = PMMain.ModeEnum.Projektdaten Then
+                ElseIf m_Mode = PMMain.ModeEnum.Projektdaten AndAlso e.RowIndex >= 0 Then
                     Panel2.Controls.Clear()
                     Dim ID As Object = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
                     Dim strID As String = dgStamm.Rows(e.RowIndex).Cells("colRKVID").Value
@@ -77,6 +77,7 @@ Partial Public Class ucStammdaten
                             Catch ex As Exception
                                 MsgBox("Dokument ist mit keinem Programm verknüpft!", MsgBoxStyle.Exclamation, "Dokument öffnen...")
                             End Try
+                            p.Dispose()
                         Else
                             MsgBox("Dokument wurde nicht gefunden!" & vbNewLine & path, MsgBoxStyle.Exclamation, "Dokument öffnen...")
                         End If
@@ -171,8 +172,8 @@ Partial Public Class ucStammdaten
                     If dgStamm.Columns(e.ColumnIndex).Name = "colBezeichnung" Then
                         Dim proc As Process = DocumentHelper.OpenDocument(dgStamm.Rows(e.RowIndex).Cells("colDocID").Value, m_datasource)
                         If Not proc Is Nothing Then
-                            ' The handler returns only after the opened program has exited.
-                            proc.WaitForExit()
+                            ' The opened program runs on its own; only the handle is released.
+                            proc.Dispose()
                         End If
                     End If
                 End If

@@ -69,7 +69,7 @@ Partial Public Class ucStammdaten
         If m_lastKeytime.HasValue Then
             ' The timestamp is cleared before filling, so one pause in typing causes only one
             ' refill.
-            If (Now - m_lastKeytime.Value).Milliseconds >= 100 Then
+            If (Now - m_lastKeytime.Value).TotalMilliseconds >= 100 Then
                 m_lastKeytime = Nothing
                 If TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList(txtFilter.Text)
             End If
@@ -79,7 +79,7 @@ Partial Public Class ucStammdaten
 
     Private Sub picFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picFilter.Click
 
-        If TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList()
+        If TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList(txtFilter.Text)
 
     End Sub
 
@@ -178,9 +178,9 @@ Partial Public Class ucStammdaten
             If m_Mode = ModeEnum.Kostenuebersicht Then
                 Dim dr As DataRow = Dblayer.GetProjektNr(m_datasource, m_projektID)
                 PMmain.SQLParameters.Add("@projects", CType((dr("projektnr")), String))
-                ' The year range is fixed here and does not follow tbJahr.
+                ' The year range ends with the project's last year of SAP costs (tbJahr's maximum).
                 PMmain.SQLParameters.Add("@startyear", CStr(1982))
-                PMmain.SQLParameters.Add("@endyear", CStr(2020))
+                PMmain.SQLParameters.Add("@endyear", CStr(tbJahr.Maximum))
                 PMmain.SelectedReport = "Projektskostenbericht"
                 PMmain.SelectReportEnabled = False
                 PMmain.Show()
@@ -188,7 +188,7 @@ Partial Public Class ucStammdaten
             ElseIf m_Mode = ModeEnum.Indexverwaltung Then
                 PMmain.StartPosition = FormStartPosition.CenterScreen
                 PMmain.SQLParameters.Add("@startyear", CStr(1982))
-                PMmain.SQLParameters.Add("@endyear", CStr(2015))
+                PMmain.SQLParameters.Add("@endyear", Dblayer.GetMaxJahrIndex(m_datasource))
                 strErrormeldungen = strErrormeldungen.TrimEnd(","c)
                 PMmain.SelectedReport = "Baukostenindex"
                 PMmain.SelectReportEnabled = False
@@ -199,7 +199,7 @@ Partial Public Class ucStammdaten
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox("Fehler beim Erstellen des Berichts. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -393,6 +393,7 @@ Partial Class ucStammdaten
         Me.dgStamm.AllowUserToDeleteRows = False
         Me.dgStamm.AllowUserToResizeRows = False
         DataGridViewCellStyle17.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgStamm.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle17
         Me.dgStamm.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -405,6 +406,7 @@ Partial Class ucStammdaten
         DataGridViewCellStyle18.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle18.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle18.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStamm.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle18
         Me.dgStamm.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgStamm, 6)
         DataGridViewCellStyle19.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -414,6 +416,7 @@ Partial Class ucStammdaten
         DataGridViewCellStyle19.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle19.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle19.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStamm.DefaultCellStyle = DataGridViewCellStyle19
         Me.dgStamm.EnableHeadersVisualStyles = False
         Me.dgStamm.Location = New System.Drawing.Point(6, 106)
         Me.dgStamm.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)

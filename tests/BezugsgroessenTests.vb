@@ -68,4 +68,13 @@ Public Class BezugsgroessenTests
         Assert.True(uc.cmdQuittierungAufheben.Enabled)
         Assert.True(uc.dgStamm.Columns("colEingabewert").ReadOnly)
     End Sub
+
+    <Fact>
+    Public Sub Projekt_UnknownProjectIsReported()
+        Dim ds = NewDatabase(Projekt)
+        Answer(MessageBox(DialogResult.OK))
+        Stammdaten(ds, PMMain.ModeEnum.Bezugsgroessen, 2, "4712")
+        Assert.Single(Messages)
+        Assert.StartsWith("Fehler beim Aufbau der Ansicht. ", Messages(0))
+    End Sub
 End Class

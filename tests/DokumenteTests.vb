@@ -54,6 +54,21 @@ Public Class DokumenteTests
         Assert.Equal("Dokument wurde nicht gefunden!" & vbNewLine & "/tmp/fehlt\plan.pdf", Messages.Last)
     End Sub
 
+    ''' <summary>An executable document is run by Mono itself: it stands for a viewer that stays open.</summary>
+    <Fact>
+    Public Sub Dokumente_OpeningReturnsWhileTheViewerRuns()
+        Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "garlaren-dokumente")
+        IO.Directory.CreateDirectory(ordner)
+        IO.File.WriteAllText(IO.Path.Combine(ordner, "viewer.sh"), "#!/bin/sh" & vbLf & "sleep 5" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(ordner, "viewer.sh")).WaitForExit()
+        Dim ds = NewDocuments(Projekt & ";insert into T_FMS_DOKUMENTE (categoryid, doctype, dockey, bezeichnung, path, label, ext) values (900, 901, '4711-000-P-100', 'Plan', '" & ordner & "', 'viewer', 'sh')")
+        Dim uc = Stammdaten(ds, PMMain.ModeEnum.Dokumente, 1, "4711")
+        Dim uhr = Stopwatch.StartNew()
+        ClickCell(uc.dgStamm, "colBezeichnung", 0)
+        Assert.True(uhr.Elapsed.TotalSeconds < 4)
+        Assert.Empty(Messages)
+    End Sub
+
     <Fact>
     Public Sub IndexDokumente_OpenDialogForIndexDocuments()
         Dim ds = NewDocuments("")

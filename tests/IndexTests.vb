@@ -47,6 +47,7 @@ Public Class IndexTests
         uc.cmdSchnelleUebersicht.PerformClick()
         Dim report = Application.OpenForms.OfType(Of ISH.PlugInLib.FReports).Last
         Assert.Contains("Bericht: Baukostenindex", report.Controls(0).Text)
+        Assert.Contains("@endyear = 2025", report.Controls(0).Text)
         report.Close()
     End Sub
 

@@ -32,6 +32,16 @@ Public Class KostenTests
         Dim report = Application.OpenForms.OfType(Of ISH.PlugInLib.FReports).Last
         Assert.Contains("Bericht: Projektskostenbericht", report.Controls(0).Text)
         Assert.Contains("@projects = P-100", report.Controls(0).Text)
+        Assert.Contains("@endyear = 2025", report.Controls(0).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Kostenuebersicht_ShowsElementsWithoutBookedCosts()
+        Dim ds = NewDatabase(Projekt & ";update T_BAUP_SAP_PROJEKTE set abg_sachkosten=null, abg_gesamt=null")
+        Dim uc = Stammdaten(ds, PMMain.ModeEnum.Kostenuebersicht, 1, "4711")
+        Assert.Empty(Messages)
+        Assert.Equal(11, uc.dgStamm.Rows.Count)
+        Assert.Equal(0D, CDbl(Format(uc.dgStamm, "colGesamtkostenProzent", 10).Value))
     End Sub
 
     <Fact>

@@ -46,6 +46,12 @@ Public Class PlandatenTests
         uc.cmdQuittierungAufheben.PerformClick()
         Assert.False(CBool(Table(ds, "select plandaten_vollstaendig from T_BAUP_PROJEKTDATEN").Rows(0)(0)))
         Assert.True(uc.cmdAbschliessen.Enabled)
+
+        ds.ExcecuteNonQuery("create trigger gesperrt before update on T_BAUP_PROJEKTDATEN begin select raise(abort, 'gesperrt'); end")
+        Answer(MessageBox(DialogResult.OK))
+        uc.cmdAbschliessen.PerformClick()
+        Assert.StartsWith("Fehler in der Funktion Abschliessen ", Messages.Last)
+        Assert.True(uc.cmdAbschliessen.Enabled)
     End Sub
 
     <Fact>

@@ -60,4 +60,14 @@ Public Class RollenTests
             Assert.True(Gesperrt(Stammdaten(ds, PMMain.ModeEnum.Bezugsgroessen, 1, "4711")))
         Next
     End Sub
+
+    <Fact>
+    Public Sub FailedPermissionSetup_IsReportedAndLocks()
+        Dim ds = NewDatabase(Projekt & ";update T_BAUP_PROJEKTDATEN set veranw_pnr='12345678X'")
+        SetRole(700, True)
+        Answer(MessageBox(DialogResult.OK))
+        Dim uc = Stammdaten(ds, PMMain.ModeEnum.Plandaten, 1, "4711")
+        Assert.StartsWith("Fehler beim Prüfen der Berechtigung. ", Messages.Single)
+        Assert.True(Gesperrt(uc))
+    End Sub
 End Class

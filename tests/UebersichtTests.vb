@@ -13,6 +13,8 @@ Public Class UebersichtTests
         nodes.ImportRow(nodes.Rows(0))
         Dim uc = Stammdaten(ds, PMMain.ModeEnum.Projektdaten, nodes:=nodes)
         Assert.Equal(3, uc.dgStamm.Rows.Count)
+        uc.dgStamm_CellContentClick(uc.dgStamm, New DataGridViewCellEventArgs(uc.dgStamm.Columns("colName").Index, -1))
+        Assert.Empty(Messages)
         ClickCell(uc.dgStamm, "colName", 1)
         Assert.Equal("Sanierung Amt", PMMain.p_Projektname)
         Assert.Equal("P-200", PMMain.p_Projektnummer)
@@ -47,6 +49,8 @@ Public Class UebersichtTests
         Assert.Equal("Anzahl: 1", uc.lbFilter.Text)
         Assert.Equal("Amt", PMMain.pSuchparameter)
         uc.txtFilter.Text = "Halle"
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(uc.picFilter, {EventArgs.Empty})
+        Assert.Equal(1, uc.dgStamm.Rows.Count)
         Assert.Equal("P-300", uc.dgStamm.Rows(0).Cells("colProjektnr").Value)
 
         Dim naechste = Stammdaten(ds, PMMain.ModeEnum.KnotenuebersichtNodeLevel0, nodes:=Global.Host.Program.GetNodeTable(ds))
