@@ -88,10 +88,10 @@ Public Class AnsprechpersonAuswahl
                         End If
                     ElseIf IsNumeric(Filter) AndAlso col.DataType IsNot GetType(Date) Then
                         ' Commas become dots and outer dots are trimmed. An equality clause is
-                        ' added only when exactly one dot remains: "3,5" becomes "3.5" and adds
-                        ' "col=3.5".
+                        ' added when at most one dot remains: "3,5" becomes "3.5" and adds
+                        ' "col=3.5", "8" adds "col=8".
                         Dim strValue = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
-                        If CharCount(strValue, ".") = 1 Then
+                        If CharCount(strValue, ".") <= 1 Then
                             selection &= col.ColumnName & "=" & strValue & " OR "
                         End If
                     End If

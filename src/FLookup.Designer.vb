@@ -159,6 +159,7 @@ Partial Class FLookup
         Me.dglookup.AllowUserToDeleteRows = False
         Me.dglookup.AllowUserToResizeRows = False
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.Cornsilk
+        Me.dglookup.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dglookup.BackgroundColor = System.Drawing.Color.White
         Me.dglookup.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -168,6 +169,7 @@ Partial Class FLookup
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dglookup.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dglookup.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dglookup, 3)
         Me.dglookup.Cursor = System.Windows.Forms.Cursors.Arrow
@@ -178,6 +180,7 @@ Partial Class FLookup
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dglookup.DefaultCellStyle = DataGridViewCellStyle6
         Me.dglookup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dglookup.EnableHeadersVisualStyles = False
         Me.dglookup.Location = New System.Drawing.Point(0, 75)

@@ -82,7 +82,7 @@ Public Class FLookup
             dglookup.DataSource = m_dt
 
         Catch ex As Exception
-
+            MsgBox("Fehler beim Laden " & ex.Message)
         End Try
     End Sub
 
@@ -107,13 +107,15 @@ Public Class FLookup
                     ' The row's current values already hold the edited name, so the name as loaded
                     ' is passed separately from the row's original version.
                     Dblayer.UpdateLookup(m_ds, r, CStr(r("short", DataRowVersion.Original)))
+                    ' A stored row is accepted, so a later edit starts from the saved name.
+                    r.AcceptChanges()
                 End If
 
             Next
             cmdSave.Enabled = False
             cmdVerwerfen.Enabled = False
         Catch ex As Exception
-
+            MsgBox("Fehler beim Speichern " & ex.Message)
         End Try
     End Sub
 
@@ -129,7 +131,7 @@ Public Class FLookup
                 MsgBox("Eingabefeld muss ausgefüllt werden. ", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-
+            MsgBox("Fehler beim Hinzufügen " & ex.Message)
         End Try
     End Sub
 
@@ -148,16 +150,14 @@ Public Class FLookup
                     ' The id is converted to Integer before it is appended to the statement.
                     Dim sql As String = "delete from t_baup_lookup where autoid=" & AutoID
                     m_ds.ExcecuteNonQuery(sql)
+                    ' The reload runs only after a delete, so pending edits survive other clicks.
+                    LoadDaten()
                 End If
             End If
 
-            ' This reload runs after every content click, not only after a delete, and it rebinds
-            ' the grid to a freshly loaded table.
-            LoadDaten()
-
 
         Catch ex As Exception
-
+            MsgBox("Fehler beim Löschen " & ex.Message)
         End Try
     End Sub
 

@@ -81,9 +81,9 @@ Public Class UserAuswahl
                                 txNo = txNo.TrimEnd(".")
                                 txNo = txNo.TrimStart(".")
 
-                                ' A clause is added only when exactly one dot remains, e.g. "3,5"
-                                ' becomes "3.5"; "12" adds nothing.
-                                If CharCount(txNo, ".") = 1 Then
+                                ' A clause is added when at most one dot remains, e.g. "3,5"
+                                ' becomes "3.5" and "12" stays "12".
+                                If CharCount(txNo, ".") <= 1 Then
                                     filterText = filterText & dc.ColumnName & "=" & txNo & " OR "
                                 End If
                             End If

@@ -122,6 +122,7 @@ Public Class ucFirmenzuweisung
                 m_ds.ExcecuteNonQuery(sqlst)
                 Loaddaten()
             End If
+            frmAuswahl.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucFirmenzuweisung), "Fehler beim Zuweisen " & ex.Message, ex)
         End Try

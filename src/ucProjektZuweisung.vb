@@ -285,6 +285,7 @@ Public Class ucProjektZuweisung
                     ' rows.
                     LoadDatenFirmen()
                 End If
+                Freigabe.Dispose()
             End If
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucProjektZuweisung), "Fehler beim Zuweisen der Firmen!", ex)

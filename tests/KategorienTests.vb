@@ -51,13 +51,37 @@ Public Class KategorienTests
                    lookup.cmdAdd.PerformClick()
                    EditCell(lookup.dglookup, "colBezeichnung", 0, "Neubau Schule")
                    lookup.cmdSave.PerformClick()
+                   EditCell(lookup.dglookup, "colBezeichnung", 0, "Neubau Halle")
+                   ClickCell(lookup.dglookup, "colBezeichnung", 1)
+                   lookup.cmdSave.PerformClick()
                    Answer(MessageBox(DialogResult.Yes))
                    ClickCell(lookup.dglookup, "colDelete", 2)
                    Return DialogResult.Cancel
                End Function)
         ClickCell(uc.dgStamm, "colEdit", 0)
         Assert.Equal({"Eingabefeld muss ausgefüllt werden. ", "Wollen Sie den Eintrag wirklich löschen?"}, Messages)
-        Assert.Equal({"Neubau Schule", "Umbau"}, Table(ds, "select lookupeintrag from T_BAUP_LOOKUP where pautoid=900 order by autoid").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-        Assert.Equal("Neubau Schule,Umbau", uc.dgStamm.Rows(0).Cells("colinhalte").FormattedValue)
+        Assert.Equal({"Neubau Halle", "Umbau"}, Table(ds, "select lookupeintrag from T_BAUP_LOOKUP where pautoid=900 order by autoid").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal("Neubau Halle,Umbau", uc.dgStamm.Rows(0).Cells("colinhalte").FormattedValue)
+    End Sub
+
+    <Fact>
+    Public Sub FLookup_ReportsFailedSaveAndAdd()
+        Dim ds = NewDatabase("insert into T_BAUP_LOOKUP (autoid, pautoid, lookuptyp, lookupeintrag) values (1, 900, '900', 'Neubau')")
+        Dim uc = Stammdaten(ds, PMMain.ModeEnum.Kategorien)
+        Answer(Function(dialog)
+                   Dim lookup = CType(dialog, FLookup)
+                   EditCell(lookup.dglookup, "colBezeichnung", 0, "Neubau Schule")
+                   ds.ExcecuteNonQuery("create trigger gesperrt before update on T_BAUP_LOOKUP begin select raise(abort, 'gesperrt'); end;" &
+                                       "create trigger gesperrt2 before insert on T_BAUP_LOOKUP begin select raise(abort, 'gesperrt'); end")
+                   Answer(MessageBox(DialogResult.OK), MessageBox(DialogResult.OK))
+                   lookup.cmdSave.PerformClick()
+                   lookup.TextBox1.Text = "Sanierung"
+                   lookup.cmdAdd.PerformClick()
+                   Return DialogResult.Cancel
+               End Function)
+        ClickCell(uc.dgStamm, "colEdit", 0)
+        Assert.Equal(2, Messages.Count)
+        Assert.StartsWith("Fehler beim Speichern ", Messages(0))
+        Assert.StartsWith("Fehler beim Hinzufügen ", Messages(1))
     End Sub
 End Class

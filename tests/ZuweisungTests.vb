@@ -68,8 +68,10 @@ Public Class ZuweisungTests
         Dim gefiltert As String = ""
         Answer(Function(dialog)
                    Dim auswahl = CType(dialog, UserAuswahl)
+                   auswahl.txtFilter.Text = "4"
+                   gefiltert = String.Join(",", Liste(auswahl.dgUser, "colUser")) & ";"
                    auswahl.txtFilter.Text = "Berta"
-                   gefiltert = String.Join(",", Liste(auswahl.dgUser, "colUser"))
+                   gefiltert &= String.Join(",", Liste(auswahl.dgUser, "colUser"))
                    ClickCell(auswahl.dgUser, "colAuswahl", 0)
                    Return DialogResult.OK
                End Function)
@@ -80,11 +82,12 @@ Public Class ZuweisungTests
                    Return DialogResult.Cancel
                End Function)
         uc.btnUserZuw.PerformClick()
-        Assert.Equal("berta", gefiltert)
+        Assert.Equal("berta;berta", gefiltert)
         Assert.Equal({"berta"}, Liste(uc.dgUser, "colUser"))
 
         Answer(Function(dialog)
-                   ClickCell(CType(dialog, AnsprechpersonAuswahl).dgAnsp, "colAuswahl", 1)
+                   CType(dialog, AnsprechpersonAuswahl).txtFilter.Text = "8"
+                   ClickCell(CType(dialog, AnsprechpersonAuswahl).dgAnsp, "colAuswahl", 0)
                    Return DialogResult.OK
                End Function)
         uc.TabControl1.SelectedTab = uc.TabPage4
