@@ -142,8 +142,7 @@ Partial Public Class ucStammdaten
 
                     If m_Mode = PMMain.ModeEnum.Bezugsgroessen Then
                         cmdAbschliessen.Enabled = False
-                        ' This makes the grid read-only.
-                        dgStamm.ReadOnly = Not False
+                        dgStamm.ReadOnly = True
                         KeineBerechtigung()
                     ElseIf m_Mode = PMMain.ModeEnum.Plandaten Then
                         KeineBerechtigung()
@@ -294,9 +293,7 @@ Partial Public Class ucStammdaten
             ' Only rows in the Modified state are written. Added or Deleted rows in m_dt are not
             ' sent by this loop.
             For Each datarow As DataRow In m_dt.Rows
-                Dim Status As DataRowState = datarow.RowState
-
-                If Status = DataRowState.Modified Then
+                If datarow.RowState = DataRowState.Modified Then
                     If m_Mode = PMMain.ModeEnum.Indexverwaltung Then
                         Dblayer.InsertIndex(m_datasource, datarow.Item("jahr"), datarow.Item("monat"), datarow.Item("baukostenindex"), True)
                     ElseIf m_Mode = PMMain.ModeEnum.IndexGrunddaten Then
@@ -523,7 +520,7 @@ Partial Public Class ucStammdaten
         End Try
     End Sub
 
-    Private Sub cmdAbschließenBestand_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbschliessenBestand.Click
+    Private Sub cmdAbschliessenBestand_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbschliessenBestand.Click
         Try
             ' The current user's PNR is recorded as the one who closed the stock reconciliation.
             Dblayer.UpdatePlandatenBestand(m_datasource, m_projektID, m_pnr)

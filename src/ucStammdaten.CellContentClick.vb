@@ -20,8 +20,8 @@ Partial Public Class ucStammdaten
             If (m_Mode = PMMain.ModeEnum.KnotenuebersichtNodeLevel1 OrElse m_Mode = PMMain.ModeEnum.KnotenuebersichtNodeLevel0 OrElse m_Mode = PMMain.ModeEnum.KnotenuebersichtNodeLevel2) AndAlso dgStamm.Columns(e.ColumnIndex).Name = "colProjektname" OrElse m_Mode = PMMain.ModeEnum.Projektdaten And dgStamm.Columns(e.ColumnIndex).Name = "colName" Then
                 If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                     Panel2.Controls.Clear()
-                    Dim ID As Object = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
-                    Dim strID As String = dgStamm.Rows(e.RowIndex).Cells("colRKVID").Value
+                    Dim projektID As Object = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
+                    Dim rkvID As String = dgStamm.Rows(e.RowIndex).Cells("colRKVID").Value
 
                     If m_Mode = PMMain.ModeEnum.Projektdaten Then
                         ' Projektdaten rows hold the project name in colName. Node overview rows
@@ -36,23 +36,23 @@ Partial Public Class ucStammdaten
 
                     ' The grid is replaced by the description view for the clicked row, and
                     ' EvLoadTree tells the host to refresh its tree.
-                    Dim mybuasue As New ucBaubeschreibung(m_datasource, strID, ID)
+                    Dim baubeschreibung As New ucBaubeschreibung(m_datasource, rkvID, projektID)
                     Me.Controls.Clear()
-                    Me.Controls.Add(mybuasue)
-                    mybuasue.Dock = DockStyle.Fill
+                    Me.Controls.Add(baubeschreibung)
+                    baubeschreibung.Dock = DockStyle.Fill
                     RaiseEvent EvLoadTree(Me, Nothing)
                 ElseIf m_Mode = PMMain.ModeEnum.Projektdaten AndAlso e.RowIndex >= 0 Then
                     Panel2.Controls.Clear()
-                    Dim ID As Object = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
-                    Dim strID As String = dgStamm.Rows(e.RowIndex).Cells("colRKVID").Value
+                    Dim projektID As Object = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
+                    Dim rkvID As String = dgStamm.Rows(e.RowIndex).Cells("colRKVID").Value
                     PMMain.p_Projektname = dgStamm.Rows(e.RowIndex).Cells("colName").Value
 
                     PMMain.p_Projektnummer = dgStamm.Rows(e.RowIndex).Cells("colProjektnr").Value
 
-                    Dim mybuasue As New ucBaubeschreibung(m_datasource, strID, ID)
+                    Dim baubeschreibung As New ucBaubeschreibung(m_datasource, rkvID, projektID)
                     Me.Controls.Clear()
-                    Me.Controls.Add(mybuasue)
-                    mybuasue.Dock = DockStyle.Fill
+                    Me.Controls.Add(baubeschreibung)
+                    baubeschreibung.Dock = DockStyle.Fill
                     RaiseEvent EvLoadTree(Me, Nothing)
                 End If
             End If
@@ -93,7 +93,7 @@ Partial Public Class ucStammdaten
                 If Not IsDBNull(dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value) Then
                     autoid = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
                 End If
-                Dim saveAuto As Boolean = False
+                Dim neuLaden As Boolean = False
                 If (dgStamm.Columns(e.ColumnIndex).Name = "colDelete") Then
 
                     If MsgBox("Wollen Sie den Eintrag wirklich entfernen? ", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
@@ -153,7 +153,7 @@ Partial Public Class ucStammdaten
                         End If
                         ' This is set only after the user confirmed the deletion, and it triggers
                         ' the reload below.
-                        saveAuto = True
+                        neuLaden = True
                     End If
 
                 ElseIf dgStamm.Columns(e.ColumnIndex).Name = "colEdit" Then
@@ -166,7 +166,7 @@ Partial Public Class ucStammdaten
                     frm.ShowDialog()
                     ' This is set whatever the dialog returns, so the grid reloads after every
                     ' edit dialog.
-                    saveAuto = True
+                    neuLaden = True
                 ElseIf m_Mode = PMMain.ModeEnum.Dokumente Then
 
                     If dgStamm.Columns(e.ColumnIndex).Name = "colBezeichnung" Then
@@ -177,7 +177,7 @@ Partial Public Class ucStammdaten
                         End If
                     End If
                 End If
-                If saveAuto Then
+                If neuLaden Then
                     Loaddaten("")
                 End If
             End If

@@ -57,7 +57,7 @@ Partial Public Class ucStammdaten
     ''' <summary>
     ''' Each key press restarts the pause that OnTimer waits for before filtering.
     ''' </summary>
-    Private Sub tbSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtFilter.KeyDown
+    Private Sub txtFilter_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtFilter.KeyDown
 
         txtFilter.ForeColor = Color.Black
         m_lastKeytime = Now
@@ -169,31 +169,28 @@ Partial Public Class ucStammdaten
         Try
 
             myParams(0) = "000000-000-000"
-            Dim strErrormeldungen As String = ""
-            Dim ReportsPath As String = ISH.PlugInLib.PlugInManager.ReportsPath
-            Dim PMmain As New FReports(ReportsPath, "PRO", myParams, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Modal, EnumReportAusgabe.Berichtsausgabe)
-            PMmain.Filter = FReports.FilterScope.Project
+            Dim bericht As New FReports(PlugInManager.ReportsPath, "PRO", myParams, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Modal, EnumReportAusgabe.Berichtsausgabe)
+            bericht.Filter = FReports.FilterScope.Project
 
             ' Only these two modes open a report; any other mode returns without showing one.
             If m_Mode = ModeEnum.Kostenuebersicht Then
                 Dim dr As DataRow = Dblayer.GetProjektNr(m_datasource, m_projektID)
-                PMmain.SQLParameters.Add("@projects", CType((dr("projektnr")), String))
+                bericht.SQLParameters.Add("@projects", CStr(dr("projektnr")))
                 ' The year range ends with the project's last year of SAP costs (tbJahr's maximum).
-                PMmain.SQLParameters.Add("@startyear", CStr(1982))
-                PMmain.SQLParameters.Add("@endyear", CStr(tbJahr.Maximum))
-                PMmain.SelectedReport = "Projektskostenbericht"
-                PMmain.SelectReportEnabled = False
-                PMmain.Show()
-                PMmain.RunReport()
+                bericht.SQLParameters.Add("@startyear", "1982")
+                bericht.SQLParameters.Add("@endyear", CStr(tbJahr.Maximum))
+                bericht.SelectedReport = "Projektskostenbericht"
+                bericht.SelectReportEnabled = False
+                bericht.Show()
+                bericht.RunReport()
             ElseIf m_Mode = ModeEnum.Indexverwaltung Then
-                PMmain.StartPosition = FormStartPosition.CenterScreen
-                PMmain.SQLParameters.Add("@startyear", CStr(1982))
-                PMmain.SQLParameters.Add("@endyear", Dblayer.GetMaxJahrIndex(m_datasource))
-                strErrormeldungen = strErrormeldungen.TrimEnd(","c)
-                PMmain.SelectedReport = "Baukostenindex"
-                PMmain.SelectReportEnabled = False
-                PMmain.Show()
-                PMmain.RunReport()
+                bericht.StartPosition = FormStartPosition.CenterScreen
+                bericht.SQLParameters.Add("@startyear", "1982")
+                bericht.SQLParameters.Add("@endyear", Dblayer.GetMaxJahrIndex(m_datasource))
+                bericht.SelectedReport = "Baukostenindex"
+                bericht.SelectReportEnabled = False
+                bericht.Show()
+                bericht.RunReport()
 
             Else
                 Exit Sub

@@ -6,7 +6,7 @@ Partial Public Class ucStammdaten
 
 #Region "DataGrid"
 
-  Private Sub dgStamm_CellCellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgStamm.CellFormatting
+  Private Sub dgStamm_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgStamm.CellFormatting
     Try
 
       If dgStamm.Columns(e.ColumnIndex).Name = "colDurchschnitt" Then
@@ -18,13 +18,13 @@ Partial Public Class ucStammdaten
         ' Each format of this cell queries the lookup entries for the row. The entries are joined
         ' with commas and the last comma is trimmed, so no entries give "".
         Dim lookuptypid As String = dgStamm.Rows(e.RowIndex).Cells("colLookupTypId").Value
-        Dim rownumber As Integer = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
-        Dim dt As DataTable = Dblayer.GetLookupeintraege(m_datasource, lookuptypid, rownumber)
-        Dim x As String = ""
-        For Each row2 As DataRow In dt.Rows()
-          x = x & row2("lookupeintrag").ToString & ","
+        Dim autoid As Integer = dgStamm.Rows(e.RowIndex).Cells("colAutoId").Value
+        Dim dt As DataTable = Dblayer.GetLookupeintraege(m_datasource, lookuptypid, autoid)
+        Dim eintraege As String = ""
+        For Each row As DataRow In dt.Rows()
+          eintraege = eintraege & row("lookupeintrag").ToString & ","
         Next
-        e.Value = x.TrimEnd(","c)
+        e.Value = eintraege.TrimEnd(","c)
 
       End If
 
@@ -318,8 +318,8 @@ Partial Public Class ucStammdaten
     'Indexwert in dezimaldarstellung auch mit komma nicht nur mit Punkt (Muss da diese Konvertierung überhaupt sein?)
     If m_Mode = PMMain.ModeEnum.Indexverwaltung OrElse m_Mode = PMMain.ModeEnum.IndexGrunddaten Then
       ' Setting Text raises TextChanged again. The second pass finds no dot and stops.
-      If tbTextbox1.Text.ToString.Contains(".") Then
-        tbTextbox1.Text = tbTextbox1.Text.ToString.Replace(".", ",")
+      If tbTextbox1.Text.Contains(".") Then
+        tbTextbox1.Text = tbTextbox1.Text.Replace(".", ",")
       End If
       'Buttons aktivieren wenn etwas geändert in der Textbox
     ElseIf m_Mode = PMMain.ModeEnum.Kostenuebersicht Then
@@ -332,8 +332,8 @@ Partial Public Class ucStammdaten
 
   Private Sub tbTextbox2_TextChanged(sender As Object, e As EventArgs) Handles tbTextbox2.TextChanged
     If m_Mode = PMMain.ModeEnum.Bezugsgroessen Then
-      If tbTextbox2.Text.ToString.Contains(".") Then
-        tbTextbox2.Text = tbTextbox2.Text.ToString.Replace(".", ",")
+      If tbTextbox2.Text.Contains(".") Then
+        tbTextbox2.Text = tbTextbox2.Text.Replace(".", ",")
       End If
     End If
   End Sub
@@ -353,9 +353,9 @@ Partial Public Class ucStammdaten
   'Gesperrt wenn chkKosten angehakt ist
   Private Sub tbJahr_ValueChanged(sender As Object, e As EventArgs)
     ' Setting tbJahr.Value below raises this event again. Tag is set while this runs, so the
-    ' nested call skips everything, and loaddaten2 runs once per user change. InternalCounter is
+    ' nested call skips everything, and loaddaten2 runs once per user change. letztesJahr is
     ' Static, so it keeps the last year found in m_jahr across calls.
-    Static InternalCounter As Integer
+    Static letztesJahr As Integer
     Try
 
 
@@ -364,24 +364,24 @@ Partial Public Class ucStammdaten
         'nächsten Wert einstellen ... da Fehleranfällig
         If m_Mode = PMMain.ModeEnum.Kostenuebersicht AndAlso m_jahr.Count > 1 Then
           If m_jahr.Contains(tbJahr.Value) Then
-            InternalCounter = tbJahr.Value
+            letztesJahr = tbJahr.Value
           Else
             ' Jumps from the last valid year to its neighbour in m_jahr, in the direction the user
             ' stepped. If the last valid year is at index 1 and the user steps up to a value not
-            ' in the list, m_jahr(2) is taken. If InternalCounter is not in the list, ii is -1:
+            ' in the list, m_jahr(2) is taken. If letztesJahr is not in the list, index is -1:
             ' stepping up takes m_jahr(0), and stepping down leaves the value as typed.
-            Dim ii As Integer = m_jahr.IndexOf(InternalCounter)
+            Dim index As Integer = m_jahr.IndexOf(letztesJahr)
 
-            If tbJahr.Value > InternalCounter Then
-              If ii < m_jahr.Count - 1 Then
-                tbJahr.Value = m_jahr(ii + 1)
+            If tbJahr.Value > letztesJahr Then
+              If index < m_jahr.Count - 1 Then
+                tbJahr.Value = m_jahr(index + 1)
               End If
             Else
-              If ii > 0 Then
-                tbJahr.Value = m_jahr(ii - 1)
+              If index > 0 Then
+                tbJahr.Value = m_jahr(index - 1)
               End If
             End If
-            InternalCounter = tbJahr.Value
+            letztesJahr = tbJahr.Value
           End If
         End If
         tbJahr.Tag = Nothing
@@ -426,17 +426,17 @@ Partial Public Class ucStammdaten
   Private Sub setzenVonJahrMonat()
 
     Try
-      Dim j As String = Dblayer.GetMaxJahrIndex(m_datasource)
-      Dim m As String = Dblayer.GetMaxMonthIndex(m_datasource, j)
-      ' The next period after the latest stored index: month 12 rolls over to month 1 of year j +
-      ' 1, and month 5 gives month 6 of year j. A failed query or conversion ends in the message
+      Dim jahr As String = Dblayer.GetMaxJahrIndex(m_datasource)
+      Dim monat As String = Dblayer.GetMaxMonthIndex(m_datasource, jahr)
+      ' The next period after the latest stored index: month 12 rolls over to month 1 of the next
+      ' year, and month 5 gives month 6 of the same year. A failed query or conversion ends in the message
       ' below.
-      If m = 12 Then
+      If monat = 12 Then
         tbMonat.Value = 1
-        tbJahr.Value = j + 1
+        tbJahr.Value = jahr + 1
       Else
-        tbMonat.Value = m + 1
-        tbJahr.Value = j
+        tbMonat.Value = monat + 1
+        tbJahr.Value = jahr
 
       End If
     Catch ex As Exception

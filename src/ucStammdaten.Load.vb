@@ -80,8 +80,8 @@ Partial Public Class ucStammdaten
                 ' per-project columns Autowert and Eingabewert are hidden in that case.
                 If m_projektID = 0 Then 'Bezugsgrößenverwaltung
                     EinAusblendenTextboxen(True, False, True, False, False, False)
-                    CType(dgStamm, DataGridView).Columns.Item("colAutowert").Visible = False
-                    CType(dgStamm, DataGridView).Columns.Item("colEingabewert").Visible = False
+                    dgStamm.Columns.Item("colAutowert").Visible = False
+                    dgStamm.Columns.Item("colEingabewert").Visible = False
                     lbNumUpDownJahr.Text = "Priorität"
                     ' Same order as for Kategorien: set the 1..500 range first, then write the
                     ' next priority from T_BAUP_LOOKUP.
@@ -104,8 +104,8 @@ Partial Public Class ucStammdaten
                     TableLayoutPanel1.RowStyles.Item(6).Height = 110
                     lbTextAbstimmung.Text = "Die Bezugsgrößeneingabe wurde ordnungsgemäß durchgeführt, sodaß diese zu Auswertungsmöglichkeiten freigegeben werden."
                     lbUeberschrift.Text = "Bezugsgrößen"
-                    CType(dgStamm, DataGridView).Columns.Item("colBezeichnung").ReadOnly = True
-                    CType(dgStamm, DataGridView).Columns.Item("colPrioritaet").ReadOnly = True
+                    dgStamm.Columns.Item("colBezeichnung").ReadOnly = True
+                    dgStamm.Columns.Item("colPrioritaet").ReadOnly = True
 
                 End If
                 ' These labels are set in both branches. In the per-project branch the text boxes
@@ -126,30 +126,21 @@ Partial Public Class ucStammdaten
                 lbTextbox1.Text = "Geschätzte Kosten"
                 lbTextbox2.Text = "Tatsächliche Kosten"
 
-                ' Each New control is replaced at once by the existing designer control. So
                 ' Controls.Add moves lbTextbox1, tbTextbox1, lbTextbox2 and tbTextbox2 out of
                 ' their old parent into FlowLayoutPanel1, in this order: label, estimate box,
                 ' label, actual box.
-                Dim lblGeschaetzt As New Label()
-                lblGeschaetzt = lbTextbox1
                 ' This handler is attached only in Kostenuebersicht mode.
                 AddHandler tbTextbox1.TextChanged, AddressOf tbTextbox1_TextChanged
 
-                FlowLayoutPanel1.Controls.Add(lblGeschaetzt)
-                Dim txtGeschaetzt As New TextBox
-                txtGeschaetzt = tbTextbox1
+                FlowLayoutPanel1.Controls.Add(lbTextbox1)
 
-                FlowLayoutPanel1.Controls.Add(txtGeschaetzt)
+                FlowLayoutPanel1.Controls.Add(tbTextbox1)
 
-                Dim lblTatsaechlich As New Label
-                lblTatsaechlich = lbTextbox2
-                FlowLayoutPanel1.Controls.Add(lblTatsaechlich)
-                Dim txtTatsaechlich As New TextBox
-                txtTatsaechlich = tbTextbox2
+                FlowLayoutPanel1.Controls.Add(lbTextbox2)
                 ' Only the estimated cost can be typed in; the actual cost box is read-only.
-                txtTatsaechlich.ReadOnly = True
+                tbTextbox2.ReadOnly = True
 
-                FlowLayoutPanel1.Controls.Add(txtTatsaechlich)
+                FlowLayoutPanel1.Controls.Add(tbTextbox2)
 
 
             ElseIf m_Mode = PMMain.ModeEnum.Dokumente Then 'Dokumente
@@ -203,8 +194,7 @@ Partial Public Class ucStammdaten
                 EinAusblendenTextboxen(False, False, False, False, False, False)
                 cmdAdd.Visible = True
                 cmdAdd.Text = "Mitarbeiter Zuweisung"
-                ' Under Option Strict Off the string is converted to the Integer 150.
-                cmdAdd.Width = "150"
+                cmdAdd.Width = 150
                 lbUeberschrift.Text = "Referatsleitung verwalten"
                 ' In this mode cbKostenLhUh serves as the Referatsleitung picker. It is filled by
                 ' LoadComboReferatsleiter after the grid columns are built.

@@ -35,11 +35,6 @@ Partial Public Class ucStammdaten
                     ElseIf dr("LookupID") = "110" Then
                         dr("autowert") = PMMain.GetNettoFlaeche(m_datasource, m_rkvID, False)
                     End If
-                    If dr("LookupID") = "111" Then
-                        dr("autowert") = PMMain.GetBruttoFlaeche(m_datasource, m_rkvID)
-                    ElseIf dr("LookupID") = "110" Then
-                        dr("autowert") = PMMain.GetNettoFlaeche(m_datasource, m_rkvID, False)
-                    End If
                 Next
                 Dim dtProjekt As DataTable = Dblayer.GetProjektBasisdatenByAutoId(m_datasource, m_projektID)
                 ' Without a project row, the buttons and the read-only state keep whatever
@@ -144,8 +139,6 @@ Partial Public Class ucStammdaten
                 m_gesGes = 0
                 '---------------------------------------
 
-                Dim table As DataTable = dt.Clone
-
                 'summen bilden
                 For Each dr As DataRow In dtcopy.Rows
                     ' Exactly one dot in the ID marks a first-level element, e.g. "AB.12"
@@ -196,7 +189,7 @@ Partial Public Class ucStammdaten
                 Next
                 '-------------------------------------------------------
 
-                Dim table2 As DataTable = dt.Clone
+                Dim dtAnzeige As DataTable = dt.Clone
                 Dim cntr As Integer = 0
 
                 Dim bolSummeZeile As Boolean = False
@@ -223,11 +216,10 @@ Partial Public Class ucStammdaten
 
                         'UH-Projekt anzeigen
                         If cntr = 1 Then
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr)
-                            drow18.Item("unterscheidung") = "UH"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr)
+                            drProjekt.Item("unterscheidung") = "UH"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
 
                         End If
                         'Nach den GBM-Projekten soll eine Summe eingefügt werden
@@ -235,13 +227,12 @@ Partial Public Class ucStammdaten
                             drow.Item("anzeige_tiefe") = "GBM-Projekte     bud.wirksame Summe"
 
                             drow.Item("budget") = dt.Rows(cntr + 1).Item("schaetzkosten")
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr + 1)
-                            drow18.Item("unterscheidung") = "LH"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr + 1)
+                            drProjekt.Item("unterscheidung") = "LH"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
 
                             bolSummeZeile = True
 
@@ -251,18 +242,17 @@ Partial Public Class ucStammdaten
                         If drow.Item("anzeige_tiefe") = "Summe LIG und GBM-Projekte" Then
                             drow.Item("anzeige_tiefe") = "Summe LIG und GBM-Projekte   bud.wirksame Summe"
                             drow.Item("budget") = dt.Rows(cntr + 1).Item("schaetzkosten")
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr + 1)
-                            drow18.Item("unterscheidung") = "Ges"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr + 1)
+                            drProjekt.Item("unterscheidung") = "Ges"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
 
                             bolSummeZeile = True
                         End If
                         If Not bolSummeZeile Then
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
                         End If
                     Else
@@ -275,42 +265,39 @@ Partial Public Class ucStammdaten
 
                         'UH-Projekt anzeigen
                         If cntr = 1 Then
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr)
-                            drow18.Item("unterscheidung") = "AlleUH"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr)
+                            drProjekt.Item("unterscheidung") = "AlleUH"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
 
                         End If
                         'Nach den GBM-Projekten soll eine Summe eingefügt werden
                         If drow.Item("anzeige_tiefe") = "GBM-Projekte Gesamt" Then
                             drow.Item("anzeige_tiefe") = "GBM-Projekte Gesamt      bud.wirksame Summe"
                             drow.Item("budget") = dt.Rows(cntr + 1).Item("schaetzkosten")
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr + 1)
-                            drow18.Item("unterscheidung") = "AlleLH"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr + 1)
+                            drProjekt.Item("unterscheidung") = "AlleLH"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
                             bolSummeZeile = True
 
                         End If
                         If drow.Item("anzeige_tiefe") = "Summe LIG und GBM-Projekte Gesamt" Then
                             drow.Item("anzeige_tiefe") = "Summe LIG und GBM-Projekte Gesamt      bud.wirksame Summe"
                             drow.Item("budget") = dt.Rows(cntr + 1).Item("schaetzkosten")
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
-                            Dim drow18 As DataRow = dtcopy.NewRow
-                            drow18 = dt.Rows(cntr + 1)
-                            drow18.Item("unterscheidung") = "AlleGes"
-                            drow18.Item("anzeige_tiefe") = "PRO " & drow18.Item("projektdefinition") & " " & drow18.Item("projektbezeichnung")
-                            table2.ImportRow(drow18)
+                            Dim drProjekt As DataRow = dt.Rows(cntr + 1)
+                            drProjekt.Item("unterscheidung") = "AlleGes"
+                            drProjekt.Item("anzeige_tiefe") = "PRO " & drProjekt.Item("projektdefinition") & " " & drProjekt.Item("projektbezeichnung")
+                            dtAnzeige.ImportRow(drProjekt)
 
                             bolSummeZeile = True
                         End If
                         If Not bolSummeZeile Then
-                            table2.ImportRow(drow)
+                            dtAnzeige.ImportRow(drow)
 
                         End If
                     End If
@@ -319,7 +306,7 @@ Partial Public Class ucStammdaten
                 Next
 
                 ' The grid shows the rebuilt table, including the inserted project lines.
-                dt = table2
+                dt = dtAnzeige
 
                 tbTextbox1.Text = Dblayer.GetProjektSchaetzkostenByProjektnr(m_datasource, m_ProjektNr)
                 cmdSave.Enabled = False

@@ -108,7 +108,4 @@ Partial Public Class ucStammdaten
     ''' </summary>
     ''' <remarks></remarks>
     Private m_dtNode As DataTable
-
-
-    Private InternalCounter As Integer
 End Class
