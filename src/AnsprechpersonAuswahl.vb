@@ -103,9 +103,9 @@ Public Class AnsprechpersonAuswahl
             If selection <> String.Empty AndAlso m_dt IsNot Nothing Then
                 ' The grid is bound to the filtered view, and the count shown is the view's count,
                 ' not the table's.
-                Dim exportDV As New DataView(m_dt, selection, "", DataViewRowState.CurrentRows)
-                lblFilter.Text = "Anzahl: " & exportDV.Count
-                dgAnsp.DataSource = exportDV
+                Dim dv As New DataView(m_dt, selection, "", DataViewRowState.CurrentRows)
+                lblFilter.Text = "Anzahl: " & dv.Count
+                dgAnsp.DataSource = dv
             ElseIf selection = String.Empty Or Filter = My.Resources.strFilterBox Then
                 dgAnsp.DataSource = m_dt
                 lblFilter.Text = "Anzahl: " & m_dt.Rows.Count
@@ -128,7 +128,7 @@ Public Class AnsprechpersonAuswahl
 #End Region
 
 #Region " --- Frontend Events --- "
-    Private Sub dgFirma_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgAnsp.CellContentClick
+    Private Sub dgAnsp_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgAnsp.CellContentClick
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 If dgAnsp.Columns(e.ColumnIndex).Name = "colAuswahl" Then

@@ -76,9 +76,7 @@ Public Class FLookup
 
     Private Sub LoadDaten()
         Try
-            Dim dt As DataTable
-            dt = Dblayer.GetLookupdaten(m_ds, m_ParentID, m_Lookuptyp)
-            m_dt = dt
+            m_dt = Dblayer.GetLookupdaten(m_ds, m_ParentID, m_Lookuptyp)
             dglookup.DataSource = m_dt
 
         Catch ex As Exception
@@ -101,9 +99,7 @@ Public Class FLookup
         Try
             Dim r As DataRow
             For Each r In m_dt.Rows
-                Dim rs As DataRowState
-                rs = r.RowState
-                If rs = DataRowState.Modified Then
+                If r.RowState = DataRowState.Modified Then
                     ' The row's current values already hold the edited name, so the name as loaded
                     ' is passed separately from the row's original version.
                     Dblayer.UpdateLookup(m_ds, r, CStr(r("short", DataRowVersion.Original)))

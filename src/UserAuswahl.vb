@@ -105,7 +105,7 @@ Public Class UserAuswahl
                 lblFilter.Text = "Anzahl: " & dv.Count
                 dgUser.DataSource = dv
 
-            ElseIf filterText = String.Empty = True Or Filter = My.Resources.strFilterBox Then
+            ElseIf filterText = String.Empty Or Filter = My.Resources.strFilterBox Then
                 dgUser.DataSource = m_dt
                 lblFilter.Text = "Anzahl: " & m_dt.Rows.Count
             Else
@@ -122,7 +122,7 @@ Public Class UserAuswahl
         Me.Close()
     End Sub
 
-    Private Sub dgFirma_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgUser.CellContentClick
+    Private Sub dgUser_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgUser.CellContentClick
 
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then

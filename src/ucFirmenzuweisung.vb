@@ -36,7 +36,7 @@ Public Class ucFirmenzuweisung
             ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colEmail", "Email", "Email", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colTel", "Telefon", "Telefon", 10, 70, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colMobil", "Mobil", "Mobil", 10, 70, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colTel", "Fax", "Fax", 10, 70, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colFax", "Fax", "Fax", 10, 70, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAnsprechpartner, "colAnmerkung", "Anmerkung", "Anmerkung", 10, 170, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
         Catch ex As Exception

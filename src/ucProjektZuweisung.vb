@@ -274,18 +274,18 @@ Public Class ucProjektZuweisung
     Private Sub cmdZuweisung_Click(sender As Object, e As EventArgs) Handles cmdZuweisung.Click
         Try
             If SelectedGroupUid.HasValue Then
-                Dim Freigabe As FDocFirmenAuswahl = New FDocFirmenAuswahl(m_ds)
+                Dim auswahl As FDocFirmenAuswahl = New FDocFirmenAuswahl(m_ds)
 
-                Freigabe.StartPosition = FormStartPosition.CenterParent
-                Freigabe.ShowDialog()
+                auswahl.StartPosition = FormStartPosition.CenterParent
+                auswahl.ShowDialog()
                 ' Ids of -1 or below are not saved.
-                If Freigabe.pFirmenID > -1 Then
-                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Firmen, dgFirmen, "colFirmenID", CStr(Freigabe.pFirmenID))
+                If auswahl.pFirmenID > -1 Then
+                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Firmen, dgFirmen, "colFirmenID", CStr(auswahl.pFirmenID))
                     ' Reloads from the store so the grid shows the saved list rather than the old
                     ' rows.
                     LoadDatenFirmen()
                 End If
-                Freigabe.Dispose()
+                auswahl.Dispose()
             End If
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucProjektZuweisung), "Fehler beim Zuweisen der Firmen!", ex)
@@ -295,11 +295,11 @@ Public Class ucProjektZuweisung
     Private Sub btnUserZuw_Click(sender As Object, e As EventArgs) Handles btnUserZuw.Click
         Try
             If SelectedGroupUid.HasValue Then
-                Dim Freigabe As UserAuswahl = New UserAuswahl(m_ds)
-                Freigabe.StartPosition = FormStartPosition.CenterParent
-                Freigabe.ShowDialog()
-                If Freigabe.m_UserID > -1 Then
-                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Benutzer, dgUser, "colUserID", CStr(Freigabe.m_UserID))
+                Dim auswahl As UserAuswahl = New UserAuswahl(m_ds)
+                auswahl.StartPosition = FormStartPosition.CenterParent
+                auswahl.ShowDialog()
+                If auswahl.m_UserID > -1 Then
+                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Benutzer, dgUser, "colUserID", CStr(auswahl.m_UserID))
                     LoadDatenUser()
                 End If
             End If
@@ -313,11 +313,11 @@ Public Class ucProjektZuweisung
             ' This checks the selection count directly rather than SelectedGroupUid.
             ' SetAssignValue still does nothing unless a group uid is present.
             If Me.dgZuweisungen.SelectedRows.Count = 1 Then
-                Dim Freigabe As AnsprechpersonAuswahl = New AnsprechpersonAuswahl(m_ds)
-                Freigabe.StartPosition = FormStartPosition.CenterParent
-                Freigabe.ShowDialog()
-                If Freigabe.m_AnspID > -1 Then
-                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Ansprechpartner, dgAnsprechpartner, "colAnspID", CStr(Freigabe.m_AnspID))
+                Dim auswahl As AnsprechpersonAuswahl = New AnsprechpersonAuswahl(m_ds)
+                auswahl.StartPosition = FormStartPosition.CenterParent
+                auswahl.ShowDialog()
+                If auswahl.m_AnspID > -1 Then
+                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.Ansprechpartner, dgAnsprechpartner, "colAnspID", CStr(auswahl.m_AnspID))
                     LoadDatenAnsp()
                 End If
             End If
@@ -331,8 +331,8 @@ Public Class ucProjektZuweisung
             If SelectedGroupUid.HasValue Then
                 ' Empty when no qualifying drawing was checked, and then nothing is saved.
                 Dim newProjectAssignValue = OnSelectFiles()
-                If Not String.IsNullOrWhiteSpace(CStr(newProjectAssignValue)) Then
-                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.FMSProject, dgPlaene, "colFMSProjectID", CStr(newProjectAssignValue))
+                If Not String.IsNullOrWhiteSpace(newProjectAssignValue) Then
+                    SetAssignValue(FMProjektDigitaleBaustelle.ProjektMgmtAssignTypes.FMSProject, dgPlaene, "colFMSProjectID", newProjectAssignValue)
                     LoadDatenFMSProjekt()
                 End If
             End If
@@ -405,13 +405,13 @@ Public Class ucProjektZuweisung
     ''' <summary>
     ''' Returns the checked drawing ids joined as "12;7", or an empty string when none qualify.
     ''' </summary>
-    Private Function OnSelectFiles() As Object
+    Private Function OnSelectFiles() As String
         Dim IDs As New List(Of Integer)
         Dim filter As New List(Of String)
         Dim selectedNodes As New List(Of cFMSTreeNode)
 
         With PlugInManager.Instance
-            Dim trvwNodesAfterCheckHandler =
+            Dim trvwNodesBeforeCheckHandler =
                 Sub(sender As Object, e As TreeViewEventArgs)
 
                     ' Only calls whose sender is a TreeViewCancelEventArgs are handled, and the e
@@ -442,7 +442,7 @@ Public Class ucProjektZuweisung
 
             ' selectedNodes is read only after this call returns, so its contents at that point
             ' decide the result.
-            .SelectDrawingFiles(filter, False, trvwNodesAfterCheckHandler)
+            .SelectDrawingFiles(filter, False, trvwNodesBeforeCheckHandler)
         End With
 
         If selectedNodes?.Count > 0 Then
