@@ -122,7 +122,7 @@ Partial Public Class ucStammdaten
             Dim Suchtext As String
             ' An empty filter or the placeholder text shows all rows instead of building an
             ' expression.
-            If Filter <> String.Empty AndAlso Filter <> "Suchtext hier eingeben..." Then
+            If Filter <> String.Empty AndAlso Filter <> My.Resources.strFilterBox Then
                 Suchtext = ""
                 If Not m_dt Is Nothing Then
                     For Each colum As DataColumn In m_dt.Columns
