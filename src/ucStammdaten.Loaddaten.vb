@@ -63,8 +63,6 @@ Partial Public Class ucStammdaten
 
                 'Schätzkosten
 
-                Dim GesBauPro As Double = 0
-
                 ' "beide" is passed on when neither LH nor UH is selected.
                 Dim lhuh As String = "beide"
 
@@ -157,15 +155,6 @@ Partial Public Class ucStammdaten
                             m_gesUH = If(IsDBNull(dr.Item("abg_gesamt")), 0, dr.Item("abg_gesamt"))
                         ElseIf dr("unterscheidung") = "Ges" Or dr("unterscheidung") = "AlleGes" Then
                             'nur für die Summierung --> die anderen Referate müssen aufsummiert werden
-                        End If
-                    End If
-
-
-                    ' GesBauPro adds abg_gesamt only for plain LH and UH rows and skips NULLs.
-                    ' Alle* and Ges rows are not counted.
-                    If Not IsDBNull(dr("abg_gesamt")) Then
-                        If dr("unterscheidung") = "LH" Or dr("unterscheidung") = "UH" Then
-                            GesBauPro += dr("abg_gesamt")
                         End If
                     End If
 
