@@ -5,12 +5,6 @@ Namespace My.Resources
 
         Private ReadOnly m_manager As New Global.System.Resources.ResourceManager("GarlaRen.Resources", GetType(Resources).Assembly)
 
-        Friend ReadOnly Property ResourceManager As Global.System.Resources.ResourceManager
-            Get
-                Return m_manager
-            End Get
-        End Property
-
         ''' <summary>The filter box's placeholder text.</summary>
         Friend ReadOnly Property strFilterBox As String
             Get
